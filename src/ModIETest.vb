@@ -1,0 +1,72 @@
+Module ModIETest
+
+#Region "バージョンチェック"
+    Private Function ChkBrowserVerIETest(ByVal fileName As String, ByRef productMajVer As Integer)
+        Dim blnRes As Boolean
+
+        'バージョンチェック
+        Dim brkd As String = "IETester"
+        Dim brws As String = "IETester.exe"
+        blnRes = ChkBrowserVersion(fileName, brkd, brws, productMajVer)
+
+        Return blnRes
+    End Function
+#End Region
+
+#Region "IETester開く"
+    '----------------------------------------
+    'IETesterを開く
+    '----------------------------------------
+    Public Sub OpenIETest(ByVal bml As BookmarkList, ByVal brkd As String)
+
+        Dim itemVal As Integer = bml.Number
+        Dim kind As String = bml.Kind
+        Dim url As String = bml.URL
+
+        Dim prgFile As String = OptPrgFile("IETest")
+
+        'バージョンチェック
+        Dim majorVersion As Integer = 0
+        Dim blnRes As Boolean = ChkBrowserVerIETest(prgFile, majorVersion)
+        If Not blnRes Then
+            Exit Sub
+        End If
+
+        ' For Number 0, a folder, or an empty URL, IETester is only launched.
+        If itemVal = 0 OrElse kind = "D" OrElse String.IsNullOrEmpty(url) Then
+            System.Diagnostics.Process.Start(prgFile)
+        Else
+
+            ' brkd chooses which IE engine switch goes before the address. "876" opens the same
+            ' address three times, once each in IE8, IE7 and IE6.
+            If brkd = "D" Then 'デフォルト
+                url = "-ie " & url
+            ElseIf brkd = "A" Then '全バージョン
+                url = "-all " & url
+            ElseIf brkd = "876" Then '876
+                ' For example, this gives "-ie8 u -ie7 u -ie6 u".
+                url = "-ie8 " & url & " -ie7 " & url & " -ie6 " & url
+            ElseIf brkd = "87" Then '87
+                url = "-ie8 " & url & " -ie7 " & url
+            ElseIf brkd = "8" Then '8
+                url = "-ie8 " & url
+            ElseIf brkd = "7" Then '7
+                url = "-ie7 " & url
+            ElseIf brkd = "6" Then '6
+                url = "-ie6 " & url
+            ElseIf brkd = "55" Then '5.5
+                url = "-ie55 " & url
+            Else
+                ' With an unknown brkd code, nothing is launched and no visit is recorded.
+                Exit Sub
+            End If
+            System.Diagnostics.Process.Start(prgFile, url)
+
+            ProcVisitTimeAndCount(bml)
+
+        End If
+
+    End Sub
+#End Region
+
+End Module

@@ -1,0 +1,177 @@
+Imports System.Text
+Imports System.Text.RegularExpressions
+Imports System.Threading
+
+Module ModNS9
+    Public ClassNameNS9 As String = "MozillaUIWindowClass"
+    Public DefaultTitleNS9 As String = "Netscape Navigator"
+    Public ddeName As String = "Navigator"
+    ''' <summary>
+    ''' For example, "Page - Netscape Navigator" matches and yields "Page".
+    ''' </summary>
+    Public TitlePatternNS9 As String = "^(.+) \- " & DefaultTitleNS9 & "$"
+
+    Private Function ChkBrowserVerNS9(ByVal fileName As String, ByRef productMajVer As Integer)
+        Dim ChkVer As Boolean
+        Dim KeyWord As String = "Navigator"
+        Dim ErrWord As String = "Navigator"
+        ChkVer = ChkBrowserVersion(fileName, KeyWord, ErrWord, productMajVer)
+        Return ChkVer
+    End Function
+
+    ' Netscape Navigator 9を開く //////////////////////////////////////////////////
+    Public Sub OpenNS9(ByVal bml As BookmarkList)
+        Dim ChkVer As Boolean
+        Dim PrgFile As String
+        Dim NS9Hwnd As IntPtr
+        Dim Number As Integer
+        Dim Kind, URL, Title As String
+        Dim ret As Long
+
+        Number = bml.Number
+        Kind = bml.Kind
+        URL = bml.URL
+
+        PrgFile = OptPrgFile("NS9")
+
+        Dim productMajVer As Integer = 0
+        ChkVer = ChkBrowserVerNS9(PrgFile, productMajVer)
+        If ChkVer = False Then Exit Sub
+
+        Title = ""
+
+        ' A zero Number, Kind "D" or an empty URL only starts the browser and is not recorded as a
+        ' visit.
+        If Number = 0 OrElse Kind = "D" OrElse String.IsNullOrEmpty(URL) Then
+            System.Diagnostics.Process.Start(PrgFile)
+
+        Else
+            NS9Hwnd = GetSiteTitleForNS9(Title)
+
+            ' With no matching window, the URL is passed to a new process on the command line.
+            If NS9Hwnd = 0 Then
+                System.Diagnostics.Process.Start(PrgFile, URL)
+
+            Else
+                ' Ctrl+T goes to whichever window has focus, so it must follow
+                ' SetForegroundWindow. The 100 ms and 1000 ms pauses are the only timing between
+                ' focus, the key press and the DDE request, and nothing checks that a tab was
+                ' opened.
+                If Form1.chkBoxNewTab.Checked Then
+                    ret = ClsAPI.SetForegroundWindow(NS9Hwnd)
+                    PkMsg(NS9Hwnd)
+                    Thread.Sleep(100)
+                    Dim keys() As SendKeys.wVk = {SendKeys.wVk.VK_CONTROL, SendKeys.wVk.VK_T}
+                    SendKeys.SendPluralKey(keys)
+                    Thread.Sleep(1000)
+                    OpenSiteURL(ddeName, URL)
+                Else
+                    ret = ClsAPI.SetForegroundWindow(NS9Hwnd)
+                    OpenSiteURL(ddeName, URL)
+                End If
+            End If
+
+            ' The visit is recorded on every path that had a URL, with or without a running
+            ' window.
+            ProcVisitTimeAndCount(bml)
+
+        End If
+
+    End Sub
+
+    Public Sub GetNS9()
+        Dim ChkVer As Boolean
+
+        Dim PrgFile As String = OptPrgFile("NS9")
+
+        Dim productMajVer As Integer = 0
+        ChkVer = ChkBrowserVerNS9(PrgFile, productMajVer)
+        If ChkVer = False Then Exit Sub
+
+        Dim Title, URL As String
+        Dim NS9Hwnd As IntPtr
+
+        Title = ""
+        URL = ""
+        ' Title取得
+        NS9Hwnd = GetSiteTitleForNS9(Title)
+
+        If NS9Hwnd = 0 Then
+            InfoGetSiteTitle()
+            Exit Sub
+        End If
+
+        ' URL取得
+        GetSiteURL(ddeName, URL)
+
+        ' An empty DDE reply is passed on as is.
+        ProcGetSite(Title, URL)
+
+    End Sub
+
+
+    Public Function GetSiteTitleForNS9(ByRef title As String)
+        Dim enmW As ClsAPI.EnumerateWnd
+
+        tmpEnumerateWnds.Clear()
+        ClsAPI.EnumWindows(AddressOf EnumerateWndForNS9, 0)
+
+        Dim NS9Hwnd As IntPtr = 0
+        For Each enmW In tmpEnumerateWnds
+            ' The class was already checked in the callback, so only the title is tested again
+            ' here.
+            If enmW.title = DefaultTitleNS9 OrElse Regex.IsMatch(enmW.title, TitlePatternNS9) Then
+                NS9Hwnd = enmW.hWnd
+                title = enmW.title
+                Exit For
+            End If
+        Next
+
+        If NS9Hwnd <> Nothing Then
+            ' The bare "Netscape Navigator" title means a blank page and becomes "about:blank".
+            If title = DefaultTitleNS9 Then
+                title = "about:blank"
+            ElseIf Regex.IsMatch(title, TitlePatternNS9) Then
+                title = Regex.Replace(title, TitlePatternNS9, "$1")
+            End If
+        End If
+
+        Return NS9Hwnd
+
+    End Function
+
+    Public Function EnumerateWndForNS9(ByVal hWnd As IntPtr, ByVal lParam As IntPtr) As Integer
+
+        ' タイトル名を取得
+        Dim str As New StringBuilder
+        str.Capacity = 10000
+        Call ClsAPI.GetWindowText(hWnd, str, 10000)
+
+        ' クラス名を取得
+        Dim className As New StringBuilder
+        className.Capacity = 10000
+        Call ClsAPI.GetClassName(hWnd, className, 10000)
+
+        'URL取得用
+        Dim lengthItem As New StringBuilder
+        lengthItem.Capacity = 10000
+        ClsAPI.SendMessage(hWnd, &HD, 10000, lengthItem)
+
+        Dim ew As ClsAPI.EnumerateWnd
+
+        If className.ToString = ClassNameNS9 Then
+            If str.ToString = DefaultTitleNS9 OrElse Regex.IsMatch(str.ToString, TitlePatternNS9) Then
+                ew.hWnd = hWnd
+                ew.className = className.ToString()
+                ew.title = str.ToString()
+                ew.url = ""
+                tmpEnumerateWnds.Add(ew)
+                ' Exit Function returns 0, which stops EnumWindows after the first match.
+                Exit Function
+            End If
+        End If
+        Return 1
+
+    End Function
+
+End Module

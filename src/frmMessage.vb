@@ -1,0 +1,26 @@
+Public Class frmMessage
+
+    Private Sub frmMessage_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Call ShowMessage()
+    End Sub
+
+
+    Private Sub ShowMessage()
+
+        Dim f As Form1 = CType(Me.Owner, Form1)
+
+        '位置決定
+        Me.Location = New System.Drawing.Point(CInt(GSWin.Item("left")), CInt(GSWin.Item("top")))
+
+        ' tmpMsg must be set before the form is shown; the label widens to fit but the form keeps
+        ' its size.
+        Label1.Text = tmpMsg
+
+    End Sub
+
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
+        '「OK」ボタンがクリックされたときの処理
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.Close()
+    End Sub
+End Class
