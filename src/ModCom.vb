@@ -1,20 +1,20 @@
 Partial Module ModCom
 #Region "グローバル変数"
-    Public DialogFilter As String                       'ダイアログフィルター
-    Public DialogDefaultExt As String                   'ダイアログのデフォルト拡張子
-    Public PathExt As String                            '入力ファイルパス拡張子
-    Public PathExtExe As String                         '入力ファイルパス実行ファイルの時拡張子 
-    Public DefPrgFileIE As String                       'IEの実行ファイルファイル
-    Public OptPrgFile As Hashtable                      'オプション　ブラウザのPath
-    Public OptChkBoxOpen As Hashtable                   'オプション　ブラウザのPathのチェックボックス
+    Public DialogFilter As String = "ブックマークファイル (*.bml)|*.bml"                      'ダイアログフィルター
+    Public DialogDefaultExt As String = "bml"                  'ダイアログのデフォルト拡張子
+    Public PathExt As String = ".bml"                           '入力ファイルパス拡張子
+    Public PathExtExe As String = ".exe"                        '入力ファイルパス実行ファイルの時拡張子 
+    Public DefPrgFileIE As String = "C:\Program Files\Internet Explorer\iexplore.exe"                      'IEの実行ファイルファイル
+    Public OptPrgFile As New Hashtable                      'オプション　ブラウザのPath
+    Public OptChkBoxOpen As New Hashtable                   'オプション　ブラウザのPathのチェックボックス
     Public OptCombStdBrowser As String                  'オプション　標準ブラウザ
-    Public OptRegBmFile As Hashtable                    'オプション　BMLファイルの場所
-    Public FSWin As Hashtable                             'FirstStartフォーム
-    Public GSWin As Hashtable                             'GetFromSuruga
-    Public SOWin As Hashtable                             'SettingsOK
+    Public OptRegBmFile As New Hashtable                    'オプション　BMLファイルの場所
+    Public FSWin As New Hashtable                             'FirstStartフォーム
+    Public GSWin As New Hashtable                             'GetFromSuruga
+    Public SOWin As New Hashtable                             'SettingsOK
 
     'フォルダのノードを開いているか書かれている
-    Public ExpandNums As ArrayList                      'ファイルィールドを開いている順番に覚える。開いている物をとじる時閉じる順番は以下の通りリストの逆
+    Public ExpandNums As New ArrayList                      'ファイルィールドを開いている順番に覚える。開いている物をとじる時閉じる順番は以下の通りリストの逆
 
     Public TopNodeNum As Integer                        '一番上に見えているノード番号
     Public DispLVItemSelNum As Integer                  '行内のブックマークの選択してるアイテム番号
@@ -23,18 +23,18 @@ Partial Module ModCom
     Public FreeMessage1 As String                       'フリーフラグの時の表示メッセージ
     Public TrialMessage1 As String                      'トライアルフラグの時の表示メッセージ1
 
-    Public SearchForm As frmSearch
+    Public SearchForm As New frmSearch
 
-    Public matchDataOrder As ArrayList '検索の順番を記録 2021-03-03追加
-    Public matchDatas As Hashtable '検索にマッチしたもの 2021-03-03追加
+    Public matchDataOrder As New ArrayList '検索の順番を記録 2021-03-03追加
+    Public matchDatas As New Hashtable '検索にマッチしたもの 2021-03-03追加
 
     '2021-08-03追加
     '一時的に、再帰的に列挙したウインドウ類を格納する
-    Public tmpEnumerateWnds As ArrayList
+    Public tmpEnumerateWnds As New ArrayList
     '一時的に、直近の親ウィンドウハンドルを格納する
     Public tmpChildhWnd As IntPtr
     '一時的に、直近の親ウィンドウ
-    Public tmpEnumerateChildWnds As ArrayList
+    Public tmpEnumerateChildWnds As New ArrayList
 
     '#53,#54 2021-08-14 追加
     'Unix epoch 作成
@@ -44,7 +44,7 @@ Partial Module ModCom
 #Region "Treeview上でのドラッグ＆ドロップ関連"
     '測定対象
     'ドラッグアンドドロップ
-    Public tmpTreeNodeMarker As TreeNodeMarker          '移動先
+    Public tmpTreeNodeMarker As New TreeNodeMarker          '移動先
     Public tmpDstNode As TreeNode
     Public tmpTreeNodeMarkerPosition As TreeNodeMarkerPosition
     Public folderTime As System.DateTime
@@ -53,7 +53,7 @@ Partial Module ModCom
 
 #Region "ListView上でのドラッグ＆ドロップ関連"
     'ドラッグアンドドロップ
-    Public tmpLvItemMarker As LVItemMarker          '移動先
+    Public tmpLvItemMarker As New LVItemMarker          '移動先
     Public tmpDstItem As ListViewItem               '移動先
     Public tmpLVItemMarkerPosition As LVItemMarkerPosition
     '登録に必須の4項目（フォルダ番号、フォルダ名、タイトル、URL）

@@ -13,7 +13,7 @@ Public Class frmLVProperty
         Me.Location = New System.Drawing.Point(CInt(GSWin.Item("left")), CInt(GSWin.Item("top")))
 
         'BM検索
-        key = f.ListView1.SelectedItems(0).SubItems(3).Text
+        key = GetKey(f)
         ' The fourth column of the first selected row holds the BMLs index as text; a row must be
         ' selected before this form opens.
         BML = BMLs.Item(CInt(key))
@@ -51,6 +51,11 @@ Public Class frmLVProperty
         txtURL.SelectionStart = 0
         txtComment.SelectionStart = 0
     End Sub
+
+    ' 表示するブックマークのキー（リストで最初に選択されている行の4列目）
+    Protected Overridable Function GetKey(ByVal f As Form1) As String
+        Return f.ListView1.SelectedItems(0).SubItems(3).Text
+    End Function
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         '「OK」ボタンがクリックされたときの処理

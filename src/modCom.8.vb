@@ -6,8 +6,8 @@ Imports System.Text.RegularExpressions
 Module ModCom
 
     Public BMLFilePath As String 'ブックマークファイルのパス
-    Public BMLOrder As ArrayList 'ブックマークデータの並び用配列
-    Public BMLs As Hashtable 'ブックマークデータの格納用ハッシュ
+    Public BMLOrder As New ArrayList 'ブックマークデータの並び用配列
+    Public BMLs As New Hashtable 'ブックマークデータの格納用ハッシュ
     Public BMLsMaxNumber As Integer 'ブックマークデータの最大ナンバー
     Public EditBMLsCount 'ブックマーク編集回数
     Public OpenNodeNum As Integer
@@ -19,9 +19,9 @@ Module ModCom
     'コピー・カットの時に使用
     '0:何もコピー中ではない 1:コピー中 2:カット中
     Public LVCopyFlag As Integer
-    Public LVCopyBMLOrder As ArrayList
-    Public LVCopyTopBMLOrder As ArrayList
-    Public LVCopyBMLs As Hashtable
+    Public LVCopyBMLOrder As New ArrayList
+    Public LVCopyTopBMLOrder As New ArrayList
+    Public LVCopyBMLs As New Hashtable
 
     'タイトルが取得出来なかった時の処理
     Sub InfoGetSiteTitle()

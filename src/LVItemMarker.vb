@@ -1,0 +1,79 @@
+Imports System.Windows.Forms
+
+''' <summary>
+''' The ListView twin of TreeNodeMarker. Every method drives PictureBox5..8 on the Form1 default
+''' instance, which Form1_Load parents to ListView1.
+''' </summary>
+Public Class LVItemMarker
+    Public Sub DrawUpperMarker(ByVal lv As ListView, _
+                               ByVal item As ListViewItem)
+        ' 移動先となるアイテムのBound情報を取得
+        Dim itemRect As Drawing.Rectangle = item.Bounds
+        Dim PictureBoxRight As PictureBox = Form1.PictureBox5     ' 上部オブジェクト
+        Dim PictureBoxLeft As PictureBox = Form1.PictureBox6      ' 下部オブジェクト
+        Dim PictureBoxTop As PictureBox = Form1.PictureBox7       ' 左肩オブジェクト
+        Dim PictureBoxBottom As PictureBox = Form1.PictureBox8    ' 右肩オブジェクト
+
+        ' アイテムの上部に移動先を示すマーカを出す
+        With PictureBoxRight
+            .BackColor = Drawing.Color.LimeGreen
+            .SetBounds(itemRect.Left, itemRect.Top, lv.ClientSize.Width - itemRect.Left, 1)
+            .Visible = True
+        End With
+        PictureBoxLeft.Visible = False
+        PictureBoxTop.Visible = False
+        PictureBoxBottom.Visible = False
+    End Sub
+
+    Public Sub DrawLowerMarker(ByVal lv As ListView, _
+                               ByVal item As ListViewItem)
+        Dim itemRect As Drawing.Rectangle = item.Bounds
+        Dim PictureBoxRight As PictureBox = Form1.PictureBox5     ' 上部オブジェクト
+        Dim PictureBoxLeft As PictureBox = Form1.PictureBox6      ' 下部オブジェクト
+        Dim PictureBoxTop As PictureBox = Form1.PictureBox7       ' 左肩オブジェクト
+        Dim PictureBoxBottom As PictureBox = Form1.PictureBox8    ' 右肩オブジェクト
+
+        ' アイテムの下部に移動先を示すマーカを出す
+        With PictureBoxRight
+            .BackColor = Drawing.Color.LimeGreen
+            .SetBounds(itemRect.Left, itemRect.Bottom, lv.ClientSize.Width - itemRect.Left, 1)
+            .Visible = True
+        End With
+        PictureBoxLeft.Visible = False
+        PictureBoxTop.Visible = False
+        PictureBoxBottom.Visible = False
+    End Sub
+
+    Public Sub DrawSelfMarker(ByVal lv As ListView, _
+                              ByVal item As ListViewItem)
+        ' 自身（フォルダ）へのドロップ
+        Dim itemRect As Drawing.Rectangle = item.Bounds
+        Dim PictureBoxRight As PictureBox = Form1.PictureBox5     ' 上部オブジェクト
+        Dim PictureBoxLeft As PictureBox = Form1.PictureBox6      ' 下部オブジェクト
+        Dim PictureBoxTop As PictureBox = Form1.PictureBox7       ' 左肩オブジェクト
+        Dim PictureBoxBottom As PictureBox = Form1.PictureBox8    ' 右肩オブジェクト
+
+        PictureBoxRight.BackColor = Drawing.Color.Turquoise
+        PictureBoxRight.SetBounds(itemRect.Left, itemRect.Top, itemRect.Width, 1)
+        PictureBoxLeft.BackColor = Drawing.Color.Turquoise
+        PictureBoxLeft.SetBounds(itemRect.Left, itemRect.Bottom - 1, itemRect.Width, 1)
+        PictureBoxTop.BackColor = Drawing.Color.LightSeaGreen
+        PictureBoxTop.SetBounds(itemRect.Left, itemRect.Top, 3, itemRect.Height)
+        PictureBoxBottom.BackColor = Drawing.Color.LightSeaGreen
+        PictureBoxBottom.SetBounds(itemRect.Right - 5, itemRect.Top, 5, itemRect.Height)
+
+        ' 四辺に囲われたマーカーを表示する
+        PictureBoxRight.Visible = True
+        PictureBoxLeft.Visible = True
+        PictureBoxTop.Visible = True
+        PictureBoxBottom.Visible = True
+    End Sub
+
+    Public Sub ClearMarker(ByVal lv As ListView)
+        ' 移動先を示すマーカをクリア
+        Form1.PictureBox5.Visible = False
+        Form1.PictureBox6.Visible = False
+        Form1.PictureBox7.Visible = False
+        Form1.PictureBox8.Visible = False
+    End Sub
+End Class
