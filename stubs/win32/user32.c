@@ -405,7 +405,7 @@ static struct data *make_data(const void *bytes, uint32_t size)
 }
 
 /* Rewrites the window's file with its title and text set to url, keeping its other lines. */
-static void go_to_page(HWND hwnd, const char *url)
+static void go_to_page(HWND hwnd, const char *url, const char *title_now)
 {
     char path[4096], tmp[4200];
     window_path(path, sizeof path, hwnd);
@@ -422,14 +422,14 @@ static void go_to_page(HWND hwnd, const char *url)
     int title = 0, text = 0;
     while (getline(&line, &cap, in) >= 0) {
         if (!strncmp(line, "title=", 6) && !title++)
-            fprintf(out, "title=%s\n", url);
+            fprintf(out, "title=%s\n", title_now);
         else if (!strncmp(line, "text=", 5) && !text++)
             fprintf(out, "text=%s\n", url);
         else if (strncmp(line, "title=", 6) && strncmp(line, "text=", 5))
             fprintf(out, "%s%s", line, strchr(line, '\n') ? "" : "\n");
     }
     if (!title)
-        fprintf(out, "title=%s\n", url);
+        fprintf(out, "title=%s\n", title_now);
     if (!text)
         fprintf(out, "text=%s\n", url);
     free(line);
@@ -466,7 +466,17 @@ struct data *DdeClientTransaction(unsigned char pData, uint32_t cbData, struct c
         /* The item is "url",,0xFFFFFFFF,0x0,,, (the URL may also come unquoted). */
         char *url = strdup(item[0] == '"' ? item + 1 : item);
         url[strcspn(url, item[0] == '"' ? "\"" : ",")] = '\0';
-        go_to_page(c->hwnd, url);
+        /* The page's URL stands for its title: the old URL in the title is replaced, so the
+           browser's own part of the title stays. */
+        const char *at = *w.text ? strstr(w.title, w.text) : NULL;
+        size_t size = strlen(w.title) + strlen(url) + 1;
+        char *title = malloc(size);
+        if (at)
+            snprintf(title, size, "%.*s%s%s", (int)(at - w.title), w.title, url, at + strlen(w.text));
+        else
+            snprintf(title, size, "%s", url);
+        go_to_page(c->hwnd, url, title);
+        free(title);
         free(url);
         d = make_data(&id, sizeof id);
     } else if (!strcasecmp(c->topic, "WWW_Activate")) {
