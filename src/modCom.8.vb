@@ -137,7 +137,7 @@ Module ModCom
         num = ModCom.BMLsMaxNumber + 1
 
         '行ごとに分割して配列に移す
-        tmpTxt = fileTxt.Split(New Char() {ControlChars.Cr})
+        tmpTxt = fileTxt.Split(New Char() {ControlChars.Cr, ControlChars.Lf})
 
         tcnt = 0
         leng = 0
@@ -604,7 +604,7 @@ Module ModCom
 
         '正規表現にて
         'フォルダ　or　ファイル名を取得
-        Dim Search As String = "^.+\\([^\\]+)(\\)?$"
+        Dim Search As String = "^.+[\\/]([^\\/]+)(\\)?$"
 
         If Regex.IsMatch(path, Search) Then
             FolderName = Regex.Replace(path, Search, "$1")
@@ -668,7 +668,7 @@ Module ModCom
                 BML.Number = number
                 BML.Kind = ""
                 BML.Parent = parent
-                BML.Title = Regex.Replace(fileData.ToString(), "\.url$", "")
+                BML.Title = Regex.Replace(fileData.Name, "\.url$", "")
                 BML.URL = URL
                 BML.Comment = ""
 
@@ -685,7 +685,7 @@ Module ModCom
             BML.Number = number
             BML.Kind = "D"
             BML.Parent = parent
-            BML.Title = dirData.ToString()
+            BML.Title = dirData.Name
             BML.URL = ""
             BML.Comment = ""
             ModCom.BMLOrder.Add(BML.Number)
@@ -694,7 +694,7 @@ Module ModCom
             dir_number = number
             number = number + 1
             number = ImportIEFavoritesData2( _
-              path & dirData.ToString() & "\", _
+              path & dirData.Name & "\", _
               number, dir_number)
         Next dirData
 
