@@ -1,0 +1,109 @@
+Public Class SettingsTests
+
+    Private ReadOnly IniPath As String = Path.Combine(Application.StartupPath, "setting.ini")
+
+    ' Runs the action while the options dialog it opens is filled by the callback and closed with
+    ' OK; any other modal dialog is closed and reported, as TestHelp.WithDialogs does.
+    Private Function WithOptions(ByVal action As Action, ByVal fill As Action(Of frmSettingOption)) As List(Of String)
+        Dim seen As New List(Of String)
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick,
+            Sub()
+                For Each dlg As Form In Application.OpenForms
+                    If dlg.Modal AndAlso dlg.Visible Then
+                        If TypeOf dlg Is frmSettingOption Then
+                            fill(DirectCast(dlg, frmSettingOption))
+                            DirectCast(dlg, frmSettingOption).btnOK.PerformClick()
+                        Else
+                            seen.Add(dlg.Text)
+                            dlg.Close()
+                        End If
+                        Exit For
+                    End If
+                Next
+            End Sub
+        timer.Start()
+        Try
+            action()
+            Application.DoEvents()
+        Finally
+            timer.Dispose()
+        End Try
+        Return seen
+    End Function
+
+    ' Shows Form1 as the program starts it, on whatever setting.ini is beside the program.
+    Private Function Restart() As Form1
+        CloseMainForm()
+        Dim f As Form1 = solleVo.My.MyProject.Forms.Form1
+        Assert.Empty(WithDialogs(AddressOf f.Show))
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub OptionsSetInTheDialogFollowAtOnceAndSurviveARestart()
+        Dim p As String = WriteBml("settings", "0" & vbTab & "D" & vbTab & "-1" & vbTab & "Favorites" & vbTab & "0#0" & vbTab,
+            "1" & vbTab & vbTab & "0" & vbTab & "Example" & vbTab & "http://example.com/" & vbTab & vbTab & "0" & vbTab & "0" & vbTab & "0" & vbTab & "0")
+        Dim exe As String = Path.Combine(WorkDir, "web.exe")
+        File.WriteAllText(exe, "")
+        Dim f As Form1 = StartMainForm(p)
+
+        Assert.Empty(WithOptions(AddressOf f.MnuSettingOption.PerformClick,
+            Sub(d)
+                d.chkBoxOpenFirefox.Checked = True
+                d.txtPrgFileFirefox.Text = exe
+                d.chkBoxOpenChrome.Checked = True
+                d.txtPrgFileChrome.Text = Path.Combine(WorkDir, "missing.exe")
+                d.combStdBrowser.Text = "IETester - All"
+                d.txtBookmarkFile3.Text = p
+            End Sub))
+        ' The toolbar, list menu and tray menu follow at once.
+        Assert.True(f.ToolBtnOpenFirefox.Available AndAlso f.LVCtxMnuOpenFirefox.Available AndAlso f.NICtxMnuGetFirefox.Available)
+        Assert.True(f.ToolBtnOpenFirefox.Enabled AndAlso f.ToolBtnOpenFirefox.Image IsNot Nothing)
+        Assert.True(f.ToolBtnOpenChrome.Available AndAlso Not f.ToolBtnOpenChrome.Enabled)
+        Assert.Equal("settings", f.ToolBtnOpenRegBmFile3.Text)
+
+        f.SetBounds(50, 40, 800, 600)
+        f.ListView1.Columns(1).Width = 150
+        f.chkBoxNewTab.Checked = True
+        f.MnuSearchSearch.PerformClick()
+        SearchForm.SetBounds(70, 60, 500, 280)
+        SearchForm.Close()
+        Assert.Empty(WithDialogs(AddressOf f.MnuFileFinish.PerformClick))
+
+        f = Restart()
+        Assert.Equal(New Drawing.Rectangle(50, 40, 800, 600), f.Bounds)
+        Assert.Equal(150, f.ListView1.Columns(1).Width)
+        Assert.True(f.chkBoxNewTab.Checked)
+        Assert.Equal({"70", "60", "500", "280"}, {FSWin("left"), FSWin("top"), FSWin("width"), FSWin("height")})
+        Assert.Equal("IETester - All", OptCombStdBrowser)
+        Assert.True(f.ToolBtnOpenFirefox.Available AndAlso f.ToolBtnOpenFirefox.Enabled AndAlso f.ToolBtnOpenFirefox.Image IsNot Nothing)
+        Assert.True(f.ToolBtnOpenChrome.Available AndAlso Not f.ToolBtnOpenChrome.Enabled)
+        Assert.Equal("settings", f.ToolBtnOpenRegBmFile3.Text)
+        Assert.Contains("Example", ListTitles(f))
+        ' The dialog opened from the tray menu shows what was read back.
+        Dim shown() As String = Nothing
+        Assert.Empty(WithOptions(AddressOf f.NICtxMnuSettingOption.PerformClick,
+            Sub(d) shown = {d.combStdBrowser.Text, d.txtPrgFileFirefox.Text}))
+        Assert.Equal({"IETester - All", exe}, shown)
+        CloseMainForm()
+    End Sub
+
+    <Fact>
+    Public Sub MissingOrPartlyWrittenSettingsFallBackToTheDefaults()
+        File.Delete(IniPath)
+        Dim f As Form1 = Restart()
+        Assert.Equal(New Drawing.Rectangle(20, 10, 750, 650), f.Bounds)
+        Assert.Equal("IE", OptCombStdBrowser)
+        Assert.Equal(DefPrgFileIE, OptPrgFile("IE"))
+        Assert.False(f.ToolBtnOpenIE.Available)
+
+        File.WriteAllText(IniPath, "[LOCATION]" & vbCrLf & "LEFT=120" & vbCrLf & "WIDTH=abc" & vbCrLf & "[OPTION]" & vbCrLf & "COIE=1" & vbCrLf & "CBSB=x" & vbCrLf & "PFI")
+        f = Restart()
+        Assert.Equal(New Drawing.Rectangle(120, 10, 750, 650), f.Bounds)
+        Assert.Equal(190, f.ListView1.Columns(0).Width)
+        Assert.Equal("IE", OptCombStdBrowser)
+        Assert.True(f.ToolBtnOpenIE.Available AndAlso Not f.ToolBtnOpenIE.Enabled)
+        CloseMainForm()
+    End Sub
+End Class
