@@ -239,9 +239,13 @@ Partial Module ModCom
         ' is shown or focused.
         If SearchForm Is Nothing OrElse SearchForm.IsDisposed Then
             SearchForm = frmSearch
+            ' A new window gets the menu state (icons and the Any labels) set here.
+            SetToolBtnIcon()
         End If
         If Not SearchForm.Visible Then
-            SearchForm.Show(Form1)
+            ' Shown without an owner, as SearchWord would leave it: under Mono a shown form whose
+            ' owner is taken away is no longer drawn.
+            SearchForm.Show()
         Else
             SearchForm.Focus()
         End If

@@ -727,47 +727,47 @@ Public Class frmSearch
                 ' Safari で開く
                 bml = CType(BMLs.Item(CInt(number)), BookmarkList)
                 Call OpenSafari(bml)
-            ElseIf OptCombStdBrowser = "Hide" Then
+            ElseIf OptCombStdBrowser = "Hidemaru" Then
                 ' Hide で開く
                 bml = CType(BMLs.Item(CInt(number)), BookmarkList)
                 Call OpenHide(bml)
-            ElseIf OptCombStdBrowser = "IETestDef" Then
+            ElseIf OptCombStdBrowser = "IETester - Default" Then
                 ' IETestDef で開く
                 bml = CType(BMLs.Item(CInt(number)), BookmarkList)
                 Call OpenIETest(bml, "D")
-            ElseIf OptCombStdBrowser = "IETestAll" Then
+            ElseIf OptCombStdBrowser = "IETester - All" Then
                 ' IETestAll で開く
                 bml = CType(BMLs.Item(CInt(number)), BookmarkList)
                 Call OpenIETest(bml, "A")
-            ElseIf OptCombStdBrowser = "IETest876" Then
+            ElseIf OptCombStdBrowser = "IETester - IE8 IE7 IE6" Then
                 ' IETest876 で開く
                 bml = CType(BMLs.Item(CInt(number)), BookmarkList)
                 Call OpenIETest(bml, "876")
-            ElseIf OptCombStdBrowser = "IETest87" Then
+            ElseIf OptCombStdBrowser = "IETester - IE8 IE7" Then
                 ' IETest87 で開く
                 bml = CType(BMLs.Item(CInt(number)), BookmarkList)
                 Call OpenIETest(bml, "87")
-            ElseIf OptCombStdBrowser = "IETest8" Then
+            ElseIf OptCombStdBrowser = "IETester - IE8" Then
                 ' IETest8 で開く
                 bml = CType(BMLs.Item(CInt(number)), BookmarkList)
                 Call OpenIETest(bml, "8")
-            ElseIf OptCombStdBrowser = "IETest7" Then
+            ElseIf OptCombStdBrowser = "IETester - IE7" Then
                 ' IETest7 で開く
                 bml = CType(BMLs.Item(CInt(number)), BookmarkList)
                 Call OpenIETest(bml, "7")
-            ElseIf OptCombStdBrowser = "IETest6" Then
+            ElseIf OptCombStdBrowser = "IETester - IE6" Then
                 ' IETest6 で開く
                 bml = CType(BMLs.Item(CInt(number)), BookmarkList)
                 Call OpenIETest(bml, "6")
-            ElseIf OptCombStdBrowser = "IETest55" Then
+            ElseIf OptCombStdBrowser = "IETester - IE55" Then
                 ' IETest55 で開く
                 bml = CType(BMLs.Item(CInt(number)), BookmarkList)
                 Call OpenIETest(bml, "55")
-            ElseIf OptCombStdBrowser = "Any1" Then
+            ElseIf OptCombStdBrowser = "任意のブラウザ1" Then
                 ' Any1 で開く
                 bml = CType(BMLs.Item(CInt(number)), BookmarkList)
                 Call OpenAny(bml, 1)
-            ElseIf OptCombStdBrowser = "Any2" Then
+            ElseIf OptCombStdBrowser = "任意のブラウザ2" Then
                 ' Any2 で開く
                 bml = CType(BMLs.Item(CInt(number)), BookmarkList)
                 Call OpenAny(bml, 2)
