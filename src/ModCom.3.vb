@@ -502,7 +502,8 @@ Partial Module ModCom
                         End If
 
                         ' Column 4 of the root has the form "open#n,n,...". For example,
-                        ' "12#0,3,7" sets OpenNodeNum to 12 and lists 0, 3 and 7 as expanded.
+                        ' "12#0,3,7" sets OpenNodeNum to 12 and lists 0, 3 and 7 as expanded;
+                        ' "12#" lists none.
                         ' OpenNodeNum is written to the module field at once, even if a later line
                         ' makes the read fail.
                         If Not String.IsNullOrEmpty(settings(4)) Then
@@ -520,7 +521,7 @@ Partial Module ModCom
                             If mode = "new" Then
 
                                 For i = 0 To noString.Length - 1
-                                    tmpExpandNums.Add(CInt(noString(i)))
+                                    If noString(i) <> "" Then tmpExpandNums.Add(CInt(noString(i)))
                                 Next
                             End If
                         End If

@@ -48,7 +48,7 @@ Partial Module ModCom
                                 ' Node numbers no longer in BMLOrder are skipped, so the saved
                                 ' list holds only existing items.
                                 If BMLOrder.Contains(ExpandNums(j)) Then
-                                    If j > 0 Then
+                                    If expandNumsStr <> "" Then
                                         expandNumsStr += ","
                                     End If
                                     expandNumsStr += ExpandNums(j).ToString()
@@ -57,10 +57,10 @@ Partial Module ModCom
                         End If
 
                         Dim comment1 As String = addBML.Comment
-                        ' CR+LF in a comment is replaced by a null character so each record stays
-                        ' on one line. vbCrLf has no regex metacharacters, so it matches
-                        ' literally.
-                        comment1 = Regex.Replace(comment1, vbCrLf, vbNullChar)
+                        ' A line break in a comment (CR+LF, or LF as a multiline TextBox gives
+                        ' under Mono) is replaced by a null character so each record stays on
+                        ' one line.
+                        comment1 = Regex.Replace(comment1, "\r?\n", vbNullChar)
                         lineData = CType(addBML.Number, String) + vbTab + addBML.Kind + vbTab + _
                                                                      CType(addBML.Parent, String) + vbTab + _
                                                                      addBML.Title + vbTab + _
@@ -68,7 +68,7 @@ Partial Module ModCom
                                                                      expandNumsStr + vbTab + comment1
                     Else
                         Dim comment1 As String = addBML.Comment
-                        comment1 = Regex.Replace(comment1, vbCrLf, vbNullChar)
+                        comment1 = Regex.Replace(comment1, "\r?\n", vbNullChar)
                         lineData = CType(addBML.Number, String) + vbTab + addBML.Kind + vbTab + _
                                                                      CType(addBML.Parent, String) + vbTab + _
                                                                      addBML.Title + vbTab + _
