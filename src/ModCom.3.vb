@@ -11,8 +11,8 @@ Partial Module ModCom
         Dim selNodeNum As Integer = CInt(Form1.TreeView1.TopNode.Name)
 
         If selNodeNum = srcItemNum Then
-            Dim nextNodeNum As Integer = CInt(Form1.TreeView1.TopNode.NextVisibleNode.Name)
-            Dim prevNodeNum As Integer = CInt(Form1.TreeView1.TopNode.PrevVisibleNode.Name)
+            Dim nextNodeNum As Integer = If(Form1.TreeView1.TopNode.NextVisibleNode Is Nothing, Nothing, CInt(Form1.TreeView1.TopNode.NextVisibleNode.Name))
+            Dim prevNodeNum As Integer = If(Form1.TreeView1.TopNode.PrevVisibleNode Is Nothing, Nothing, CInt(Form1.TreeView1.TopNode.PrevVisibleNode.Name))
 
             ' Comparing an Integer with Nothing compares it with 0. A neighbour numbered 0, the
             ' root, therefore counts as no neighbour, and TopNodeNum = Nothing stores 0.
