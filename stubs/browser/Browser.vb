@@ -27,14 +27,22 @@ Module Browser
         New String() {"netscape.exe", "Afx:400000:b:10011:6:0", "{0} - Netscape", "NETSCAPE", ""}
     }
 
+    Private Declare Function OpenFile Lib "libc" Alias "open" (ByVal path As String, ByVal flags As Integer, ByVal mode As Integer) As Integer
+    Private Declare Function WriteFile Lib "libc" Alias "write" (ByVal fd As Integer, ByVal buf As Byte(), ByVal count As IntPtr) As IntPtr
+    Private Declare Function CloseFile Lib "libc" Alias "close" (ByVal fd As Integer) As Integer
+
     Sub Main(ByVal args As String())
         Dim desktop As String = Environment.GetEnvironmentVariable("WIN32_DESKTOP")
         If String.IsNullOrEmpty(desktop) Then desktop = "/tmp/win32-desktop"
         Directory.CreateDirectory(desktop)
 
         Dim exeName As String = Path.GetFileName(Reflection.Assembly.GetEntryAssembly().Location)
-        File.AppendAllText(Path.Combine(desktop, "launch.log"),
-                           exeName & vbTab & String.Join(" ", args) & vbLf, New UTF8Encoding(False))
+        ' One write() to a file opened O_APPEND: stand-ins started together (FileMode.Append only
+        ' seeks to the end) would otherwise write over each other's line.
+        Dim line As Byte() = New UTF8Encoding(False).GetBytes(exeName & vbTab & String.Join(" ", args) & vbLf)
+        Dim fd As Integer = OpenFile(Path.Combine(desktop, "launch.log"), &H441, &H1B6) ' O_WRONLY|O_CREAT|O_APPEND, 0666
+        WriteFile(fd, line, CType(line.Length, IntPtr))
+        CloseFile(fd)
 
         ' The page is the last argument that is not a switch (e.g. "-new-tab <url>").
         Dim url As String = ""
