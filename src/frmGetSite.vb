@@ -11,6 +11,9 @@ Public Class frmGetSite
         ' frmAddSite's Load has cleared the texts first
         txtTitle.Text = tmpTitle
         txtURL.Text = tmpURL
+        ' フォルダ欄はボタンの行に置く（基底フォームの部品はフォントに合わせて拡大縮小済み）
+        Label4.Top = btnOK.Top + 4
+        cmbFolder.Top = btnOK.Top
 
         ' 登録先の候補となるフォルダを並び順に列挙
         For Each num As Integer In BMLOrder
