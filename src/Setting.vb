@@ -744,7 +744,7 @@ Public Class Setting
         ElseIf StdBrowser = "13" Then
             ModCom.OptCombStdBrowser = "IETester - Default"
         ElseIf StdBrowser = "14" Then
-            ModCom.OptCombStdBrowser = "IETester - ALL"
+            ModCom.OptCombStdBrowser = "IETester - All"
         ElseIf StdBrowser = "15" Then
             ModCom.OptCombStdBrowser = "IETester - IE8 IE7 IE6"
         ElseIf StdBrowser = "16" Then
@@ -1058,7 +1058,7 @@ Public Class Setting
             StdBrowser = "12"
         ElseIf ModCom.OptCombStdBrowser = "IETester - Default" Then
             StdBrowser = "13"
-        ElseIf ModCom.OptCombStdBrowser = "IETester - ALL" Then
+        ElseIf ModCom.OptCombStdBrowser = "IETester - All" Then
             StdBrowser = "14"
         ElseIf ModCom.OptCombStdBrowser = "IETester - IE8 IE7 IE6" Then
             StdBrowser = "15"
