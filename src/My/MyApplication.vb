@@ -7,9 +7,10 @@ Namespace My
         ''' then brings it forward.
         ''' </summary>
         Private Sub MyApplication_StartupNextInstance(ByVal sender As Object, ByVal e As Microsoft.VisualBasic.ApplicationServices.StartupNextInstanceEventArgs) Handles Me.StartupNextInstance
-            Dim proc As Process = Process.GetCurrentProcess()
-            Global.solleVo.ClsAPI.ShowWindow(proc.MainWindowHandle, 1)
-            Global.solleVo.ClsAPI.SetForegroundWindow(proc.MainWindowHandle)
+            ' Process.MainWindowHandle is always zero under Mono, so the main form itself is restored
+            ' (as ShowWindow SW_SHOWNORMAL did) and brought forward (as SetForegroundWindow did).
+            MainForm.WindowState = FormWindowState.Normal
+            MainForm.Activate()
         End Sub
 
     End Class
