@@ -404,7 +404,8 @@ static struct data *make_data(const void *bytes, uint32_t size)
     return d;
 }
 
-/* Rewrites the window's file with its title and text set to url, keeping its other lines. */
+/* Rewrites the window's file with its text set to url and its title to title_now, keeping its
+   other lines. */
 static void go_to_page(HWND hwnd, const char *url, const char *title_now)
 {
     char path[4096], tmp[4200];
