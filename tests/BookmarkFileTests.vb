@@ -32,32 +32,6 @@ Public Class BookmarkFileTests
         Return result
     End Function
 
-    ' Runs the action while handling each modal dialog it opens with the next handler in turn (one
-    ' beyond the handlers is closed). Returns each dialog's title and label texts.
-    Private Shared Function Answer(ByVal action As Action, ByVal ParamArray handlers() As Action(Of Form)) As List(Of String)
-        Dim seen As New List(Of String)
-        Dim pending As New Queue(Of Action(Of Form))(handlers)
-        Dim timer As New Timer With {.Interval = 100}
-        AddHandler timer.Tick,
-            Sub()
-                For Each dlg As Form In Application.OpenForms
-                    If dlg.Modal AndAlso dlg.Visible Then
-                        seen.Add(dlg.Text & String.Concat(dlg.Controls.OfType(Of Label)().Select(Function(l) "|" & l.Text)))
-                        If pending.Count > 0 Then pending.Dequeue()(dlg) Else dlg.Close()
-                        Exit For
-                    End If
-                Next
-            End Sub
-        timer.Start()
-        Try
-            action()
-            Application.DoEvents()
-        Finally
-            timer.Dispose()
-        End Try
-        Return seen
-    End Function
-
     ' Answers Mono's Open or Save dialog with a full path, as typed into its file name box.
     Private Shared Function PickFile(ByVal filePath As String) As Action(Of Form)
         Return Sub(dlg)
@@ -159,14 +133,14 @@ Public Class BookmarkFileTests
         File.Copy(a, wrong, True)
         Dim f As Form1 = StartMainForm(WriteSet("reg"))
 
-        Answer(AddressOf f.MnuSettingOption.PerformClick,
-               Sub(dlg)
-                   Dim o As frmSettingOption = CType(dlg, frmSettingOption)
-                   o.txtBookmarkFile1.Text = a
-                   o.txtBookmarkFile2.Text = Path.Combine(WorkDir, "bf-none.bml")
-                   o.txtBookmarkFile10.Text = wrong
-                   o.btnOK.PerformClick()
-               End Sub)
+        WithDialogHandlers(AddressOf f.MnuSettingOption.PerformClick,
+                           Sub(dlg)
+                               Dim o As frmSettingOption = CType(dlg, frmSettingOption)
+                               o.txtBookmarkFile1.Text = a
+                               o.txtBookmarkFile2.Text = Path.Combine(WorkDir, "bf-none.bml")
+                               o.txtBookmarkFile10.Text = wrong
+                               o.btnOK.PerformClick()
+                           End Sub)
         Assert.Equal("bf-reg-a", f.ToolBtnOpenRegBmFile1.Text)
         Assert.True(f.ToolBtnOpenRegBmFile10.Available)
         Assert.False(f.ToolBtnOpenRegBmFile3.Available)
@@ -191,18 +165,18 @@ Public Class BookmarkFileTests
         Dim copy As String = Path.Combine(WorkDir, "bf-dialog-copy")
         File.Delete(copy & ".bml")
 
-        Answer(AddressOf f.MnuFileSaveAs.PerformClick, PickFile(copy))
+        WithDialogHandlers(AddressOf f.MnuFileSaveAs.PerformClick, PickFile(copy))
         Assert.Equal(copy & ".bml", BMLFilePath)
         Assert.EndsWith("[bf-dialog-copy]", f.Text)
 
         f.MnuFileNew.PerformClick()
-        Answer(AddressOf f.ToolBtnOpen.PerformClick, PickFile(copy & ".bml"))
+        WithDialogHandlers(AddressOf f.ToolBtnOpen.PerformClick, PickFile(copy & ".bml"))
         Assert.Equal(3, TreePaths(f).Count)
         Assert.Equal(copy & ".bml", BMLFilePath)
 
         Dim wrong As String = copy & ".txt"
         File.Copy(copy & ".bml", wrong, True)
-        Dim seen As List(Of String) = Answer(AddressOf f.MnuFileOpen.PerformClick, PickFile(wrong))
+        Dim seen As List(Of String) = WithDialogHandlers(AddressOf f.MnuFileOpen.PerformClick, PickFile(wrong))
         Assert.Contains("ファイル形式が違います ", seen.Last())
         CloseMainForm()
     End Sub

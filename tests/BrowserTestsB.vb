@@ -193,22 +193,13 @@ Public Class BrowserTestsB
     Public Sub GetIntoTheChosenFolder()
         Dim f As Form1 = Start("CON9=1", "PFN9=navigator.exe")
         File.WriteAllText(Path.Combine(Desk, "16"), "parent=0" & vbLf & "class=MozillaUIWindowClass" & vbLf & "title=Page C - Netscape Navigator" & vbLf & "text=http://c.example/" & vbLf & "dde=Navigator" & vbLf)
-        Dim timer As New Windows.Forms.Timer With {.Interval = 100}
-        AddHandler timer.Tick,
-            Sub()
-                For Each dlg As Form In Application.OpenForms
-                    If dlg.Modal AndAlso dlg.Visible Then
-                        For Each c As Control In dlg.Controls.Find("cmbFolder", True)
-                            CType(c, ComboBox).SelectedItem = "Work"
-                        Next
-                        dlg.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
-                        Exit For
-                    End If
-                Next
-            End Sub
-        timer.Start()
-        ModNS9.GetNS9()
-        timer.Dispose()
+        Assert.Single(WithDialogHandlers(AddressOf ModNS9.GetNS9,
+                                         Sub(dlg)
+                                             For Each c As Control In dlg.Controls.Find("cmbFolder", True)
+                                                 CType(c, ComboBox).SelectedItem = "Work"
+                                             Next
+                                             dlg.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+                                         End Sub))
         Dim added As BookmarkList = CType(BMLs(4), BookmarkList)
         Assert.Equal({"Page C", "http://c.example/", "1"}, {added.Title, added.URL, CStr(added.Parent)})
         Assert.Equal(2, BMLOrder.IndexOf(4))

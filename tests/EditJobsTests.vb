@@ -29,31 +29,7 @@ Public Class EditJobsTests
         Return File.ReadAllLines(BMLFilePath).Select(Function(l) String.Join(" ", l.Split(vbTab).Take(4).Where(Function(c, i) i <> 1))).ToList()
     End Function
 
-    ' Runs the action and hands each modal dialog it opens, in turn, to the next step, which fills
-    ' and closes it; a dialog beyond the steps is closed. Returns the dialogs' type names.
-    Private Shared Function Answer(ByVal action As Action, ByVal ParamArray steps() As Action(Of Form)) As List(Of String)
-        Dim seen As New List(Of String)
-        Dim timer As New Timer With {.Interval = 50}
-        AddHandler timer.Tick,
-            Sub()
-                Dim dlg As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Modal AndAlso x.Visible)
-                If dlg Is Nothing Then Return
-                timer.Stop()
-                seen.Add(dlg.GetType().Name)
-                If seen.Count <= steps.Length Then steps(seen.Count - 1)(dlg) Else dlg.Close()
-                timer.Start()
-            End Sub
-        timer.Start()
-        Try
-            action()
-            Application.DoEvents()
-        Finally
-            timer.Dispose()
-        End Try
-        Return seen
-    End Function
-
-    ' A step: sets the named text boxes (name, text, name, text ...) and clicks the button.
+    ' A handler: sets the named text boxes (name, text, name, text ...) and clicks the button.
     Private Shared Function Fill(ByVal button As String, ByVal ParamArray texts() As String) As Action(Of Form)
         Return Sub(dlg)
                    For i As Integer = 0 To texts.Length - 1 Step 2
@@ -107,24 +83,24 @@ Public Class EditJobsTests
                                           Fill("Cancel", "txtTitle", "X")(dlg)
                                       End Sub
 
-        Answer(Sub()
-                   f.ToolBtnAddFolder.PerformClick()
-                   f.ToolBtnAddSite.PerformClick()
-               End Sub, look, look)
+        WithDialogHandlers(Sub()
+                               f.ToolBtnAddFolder.PerformClick()
+                               f.ToolBtnAddSite.PerformClick()
+                           End Sub, look, look)
         Assert.Equal({"新規フォルダ追加|新しいフォルダ|フォルダ|False", "新規サイト追加|||True"}, opened)
         Assert.Equal(before, ListTitles(f))
         Assert.DoesNotContain(" *", f.Text)
 
         ' A new entry goes after the last selected row, or at the end of the folder.
         SelectOnly(f, "Example")
-        Answer(AddressOf f.LVCtxMnuAddSite.PerformClick, Fill("OK", "txtTitle", "Site", "txtURL", "http://site.example/", "txtComment", "note"))
+        WithDialogHandlers(AddressOf f.LVCtxMnuAddSite.PerformClick, Fill("OK", "txtTitle", "Site", "txtURL", "http://site.example/", "txtComment", "note"))
         Assert.EndsWith(" *", f.Text)
         f.ListView1.SelectedItems.Clear()
-        Answer(AddressOf f.ToolBtnAddFolder.PerformClick, Fill("OK", "txtTitle", "Box"))
+        WithDialogHandlers(AddressOf f.ToolBtnAddFolder.PerformClick, Fill("OK", "txtTitle", "Box"))
         Assert.Equal({"Work", "Home", "Example", "Site", "Second", "Box"}, ListTitles(f))
         f.TreeView1.SelectedNode = Node(f, 1)
-        Answer(AddressOf f.TVCtxMnuAddFolder.PerformClick, Fill("OK", "txtTitle", "Sub"))
-        Answer(AddressOf f.LVCtxMnuAddFolder.PerformClick, Fill("OK"))
+        WithDialogHandlers(AddressOf f.TVCtxMnuAddFolder.PerformClick, Fill("OK", "txtTitle", "Sub"))
+        WithDialogHandlers(AddressOf f.LVCtxMnuAddFolder.PerformClick, Fill("OK"))
         Assert.Equal({"Inner", "Sub", "新しいフォルダ"}, ListTitles(f))
         Assert.Equal({"Favorites", "Favorites\Work", "Favorites\Work\Sub", "Favorites\Work\新しいフォルダ", "Favorites\Home", "Favorites\Box"}, TreePaths(f))
 
@@ -147,28 +123,34 @@ Public Class EditJobsTests
         Dim at = Function(t As Integer) CStr(GetLocalDateTimeFromUnixTimeSecond(t))
 
         SelectOnly(f, "Example")
-        Answer(AddressOf f.LVCtxMnuProperty.PerformClick, look("Cancel", "Ex2"))
+        WithDialogHandlers(AddressOf f.LVCtxMnuProperty.PerformClick, look("Cancel", "Ex2"))
         f.TreeView1.SelectedNode = Node(f, 1)
-        Answer(AddressOf f.TVCtxMnuProperty.PerformClick, look("Cancel", "Job"))
+        WithDialogHandlers(AddressOf f.TVCtxMnuProperty.PerformClick, look("Cancel", "Job"))
         Assert.Equal({"Example|http://example.com/|True|c4|" & at(1600000000) & "|" & at(1600000100) & "|" & at(1600000200) & "|7",
                       "Work|フォルダ|False|c1|" & at(1600000000) & "|" & at(1600000100) & "|" & at(1600000200) & "|"}, shown)
         ' The toolbar button shows the list entry while the list has the focus, else the folder;
         ' closing the box keeps the data as it was.
         SelectOnly(f, "Inner")
-        Assert.Equal({"frmLVProperty", "frmTVProperty"}, Answer(Sub()
-                                                                  f.ListView1.Focus()
-                                                                  f.ToolBtnProperty.PerformClick()
-                                                                  f.TreeView1.Focus()
-                                                                  f.ToolBtnProperty.PerformClick()
-                                                              End Sub))
+        Dim types As New List(Of String)
+        Dim closeBox As Action(Of Form) = Sub(dlg)
+                                              types.Add(dlg.GetType().Name)
+                                              dlg.Close()
+                                          End Sub
+        Assert.Equal(2, WithDialogHandlers(Sub()
+                                               f.ListView1.Focus()
+                                               f.ToolBtnProperty.PerformClick()
+                                               f.TreeView1.Focus()
+                                               f.ToolBtnProperty.PerformClick()
+                                           End Sub, closeBox, closeBox).Count)
+        Assert.Equal({"frmLVProperty", "frmTVProperty"}, types)
         Assert.Equal("Work", Node(f, 1).Text)
         Assert.DoesNotContain(" *", f.Text)
 
-        Answer(AddressOf f.TVCtxMnuProperty.PerformClick, look("OK", "Job"))
+        WithDialogHandlers(AddressOf f.TVCtxMnuProperty.PerformClick, look("OK", "Job"))
         Assert.Equal("Favorites\Job", f.TreeView1.SelectedNode.FullPath)
         f.TreeView1.SelectedNode = Node(f, 0)
         SelectOnly(f, "Example")
-        Answer(AddressOf f.LVCtxMnuProperty.PerformClick, look("OK", "Ex2"))
+        WithDialogHandlers(AddressOf f.LVCtxMnuProperty.PerformClick, look("OK", "Ex2"))
         Assert.Equal({"Job", "Home", "Ex2", "Second"}, ListTitles(f))
         Assert.True(CType(BMLs(4), BookmarkList).ModifyTime > 1600000100)
 
@@ -308,13 +290,13 @@ Public Class EditJobsTests
     Public Sub HelpVersionShowsTheProductNameAndVersion()
         Dim f As Form1 = Start()
         Dim texts As String = ""
-        Assert.Equal({"frmVersion"}, Answer(AddressOf f.MnuHelpVersion.PerformClick,
-                                            Sub(dlg)
-                                                Dim v As frmVersion = CType(dlg, frmVersion)
-                                                texts = String.Join("|", v.Text, v.Label1.Text, v.Label2.Text, v.PictureBox1.Image IsNot Nothing)
-                                                Fill("OK")(v)
-                                            End Sub))
-        Assert.Equal("バージョン情報|solleVo|Version 1.0.0|True", texts)
+        Assert.Single(WithDialogHandlers(AddressOf f.MnuHelpVersion.PerformClick,
+                                         Sub(dlg)
+                                             Dim v As frmVersion = CType(dlg, frmVersion)
+                                             texts = String.Join("|", v.GetType().Name, v.Text, v.Label1.Text, v.Label2.Text, v.PictureBox1.Image IsNot Nothing)
+                                             Fill("OK")(v)
+                                         End Sub))
+        Assert.Equal("frmVersion|バージョン情報|solleVo|Version 1.0.0|True", texts)
         CloseMainForm()
     End Sub
 End Class

@@ -10,34 +10,13 @@ Public Class ImportExportTests
         Return String.Join(vbTab, num, kind, parent, title, url, "", regist, regist + 1, regist + 2, 0)
     End Function
 
-    ' Runs the action and answers the first modal dialog it opens by typing the path into its text
-    ' box (a file dialog's file name box) and clicking the button of that text. Later dialogs are
-    ' closed and their title and labels returned.
-    Private Shared Function WithPath(ByVal action As Action, ByVal path As String, ByVal button As String) As List(Of String)
-        Dim seen As New List(Of String)
-        Dim typed As Boolean = False
-        Dim timer As New Timer With {.Interval = 100}
-        AddHandler timer.Tick,
-            Sub()
-                Dim dlg As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(d) d.Modal AndAlso d.Visible)
-                If dlg Is Nothing Then Return
-                If Not typed Then
-                    typed = True
-                    dlg.Controls.Cast(Of Control)().First(Function(c) TypeOf c Is TextBox OrElse (TypeOf c Is ComboBox AndAlso DirectCast(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown)).Text = path
-                    dlg.Controls.OfType(Of Button)().First(Function(b) b.Text = button).PerformClick()
-                Else
-                    seen.Add(dlg.Text & String.Concat(dlg.Controls.OfType(Of Label)().Select(Function(l) "|" & l.Text)))
-                    dlg.Close()
-                End If
-            End Sub
-        timer.Start()
-        Try
-            action()
-            Application.DoEvents()
-        Finally
-            timer.Dispose()
-        End Try
-        Return seen
+    ' A handler that types the path into the dialog's first text box (a file dialog's file name
+    ' box) and clicks the button of that text.
+    Private Shared Function TypePath(ByVal path As String, ByVal button As String) As Action(Of Form)
+        Return Sub(dlg)
+                   dlg.Controls.Cast(Of Control)().First(Function(c) TypeOf c Is TextBox OrElse (TypeOf c Is ComboBox AndAlso DirectCast(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown)).Text = path
+                   dlg.Controls.OfType(Of Button)().First(Function(b) b.Text = button).PerformClick()
+               End Sub
     End Function
 
     Private Shared Function Entry(ByVal title As String) As BookmarkList
@@ -71,7 +50,7 @@ Public Class ImportExportTests
             File.WriteAllText(p, String.Join(eol, html) & eol)
             Dim f As Form1 = StartEmpty()
 
-            Assert.Empty(WithPath(AddressOf f.MnuFileImportHtml.PerformClick, p, "Open"))
+            Assert.Single(WithDialogHandlers(AddressOf f.MnuFileImportHtml.PerformClick, TypePath(p, "Open")))
 
             Assert.Equal(New String() {"Favorites", "Favorites\インポート", "Favorites\インポート\仕事"}, TreePaths(f))
             Dim a As BookmarkList = Entry("A site")
@@ -92,7 +71,7 @@ Public Class ImportExportTests
         File.WriteAllText(Path.Combine(dir, "Sub", "Inner.url"), "[InternetShortcut]" & vbCrLf & "URL=http://inner.example/" & vbCrLf)
         Dim f As Form1 = StartEmpty()
 
-        Assert.Empty(WithPath(AddressOf f.MnuFileImportIE.PerformClick, dir, "インポート"))
+        Assert.Single(WithDialogHandlers(AddressOf f.MnuFileImportIE.PerformClick, TypePath(dir, "インポート")))
 
         Assert.Equal(New String() {"Favorites", "Favorites\Fav", "Favorites\Fav\Sub"}, TreePaths(f))
         Assert.Equal({"http://top.example/", "Fav"}, {Entry("Top").URL, ParentTitle(Entry("Top"))})
@@ -105,7 +84,7 @@ Public Class ImportExportTests
         Dim other As String = WriteBml("import-other", Root, Rec(1, "D", 0, "Other", "", 100), Rec(2, "", 1, "Deep", "http://deep.example/", 200))
         Dim f As Form1 = StartMainForm(WriteBml("import-own", Root, Rec(1, "D", 0, "Mine", "", 10), Rec(2, "", 0, "Own", "http://own.example/", 20)))
 
-        Assert.Empty(WithPath(AddressOf f.MnuFileImportmLa.PerformClick, other, "インポート"))
+        Assert.Single(WithDialogHandlers(AddressOf f.MnuFileImportmLa.PerformClick, TypePath(other, "インポート")))
 
         Assert.Equal(New String() {"Favorites", "Favorites\Mine", "Favorites\Favorites", "Favorites\Favorites\Other"}, TreePaths(f))
         Dim deep As BookmarkList = Entry("Deep")
@@ -124,8 +103,8 @@ Public Class ImportExportTests
         Dim p As String = Path.Combine(WorkDir, "export.html")
         File.Delete(p)
 
-        Assert.Empty(WithPath(AddressOf f.MnuFileExport.PerformClick, p, "Save"))
-        Assert.Empty(WithPath(AddressOf f.MnuFileImportHtml.PerformClick, p, "Open"))
+        Assert.Single(WithDialogHandlers(AddressOf f.MnuFileExport.PerformClick, TypePath(p, "Save")))
+        Assert.Single(WithDialogHandlers(AddressOf f.MnuFileImportHtml.PerformClick, TypePath(p, "Open")))
 
         Dim back As List(Of String) = TreePaths(f).Where(Function(s) s.StartsWith("Favorites\インポート\")).Select(Function(s) s.Substring("Favorites\インポート\".Length)).ToList()
         Assert.Equal(before, back)

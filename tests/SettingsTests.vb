@@ -2,34 +2,12 @@ Public Class SettingsTests
 
     Private ReadOnly IniPath As String = Path.Combine(Application.StartupPath, "setting.ini")
 
-    ' Runs the action while the options dialog it opens is filled by the callback and closed with
-    ' OK; any other modal dialog is closed and reported, as TestHelp.WithDialogs does.
-    Private Function WithOptions(ByVal action As Action, ByVal fill As Action(Of frmSettingOption)) As List(Of String)
-        Dim seen As New List(Of String)
-        Dim timer As New Timer With {.Interval = 100}
-        AddHandler timer.Tick,
-            Sub()
-                For Each dlg As Form In Application.OpenForms
-                    If dlg.Modal AndAlso dlg.Visible Then
-                        If TypeOf dlg Is frmSettingOption Then
-                            fill(DirectCast(dlg, frmSettingOption))
-                            DirectCast(dlg, frmSettingOption).btnOK.PerformClick()
-                        Else
-                            seen.Add(dlg.Text)
-                            dlg.Close()
-                        End If
-                        Exit For
-                    End If
-                Next
-            End Sub
-        timer.Start()
-        Try
-            action()
-            Application.DoEvents()
-        Finally
-            timer.Dispose()
-        End Try
-        Return seen
+    ' A handler for the options dialog: fill sets its fields, then OK is clicked.
+    Private Shared Function Options(ByVal fill As Action(Of frmSettingOption)) As Action(Of Form)
+        Return Sub(dlg)
+                   fill(CType(dlg, frmSettingOption))
+                   CType(dlg, frmSettingOption).btnOK.PerformClick()
+               End Sub
     End Function
 
     ' Shows Form1 as the program starts it, on whatever setting.ini is beside the program.
@@ -48,7 +26,7 @@ Public Class SettingsTests
         File.WriteAllText(exe, "")
         Dim f As Form1 = StartMainForm(p)
 
-        Assert.Empty(WithOptions(AddressOf f.MnuSettingOption.PerformClick,
+        Assert.Equal({"オプション"}, WithDialogHandlers(AddressOf f.MnuSettingOption.PerformClick, Options(
             Sub(d)
                 d.chkBoxOpenFirefox.Checked = True
                 d.txtPrgFileFirefox.Text = exe
@@ -56,7 +34,7 @@ Public Class SettingsTests
                 d.txtPrgFileChrome.Text = Path.Combine(WorkDir, "missing.exe")
                 d.combStdBrowser.Text = "IETester - All"
                 d.txtBookmarkFile3.Text = p
-            End Sub))
+            End Sub)))
         ' The toolbar, list menu and tray menu follow at once.
         Assert.True(f.ToolBtnOpenFirefox.Available AndAlso f.LVCtxMnuOpenFirefox.Available AndAlso f.NICtxMnuGetFirefox.Available)
         Assert.True(f.ToolBtnOpenFirefox.Enabled AndAlso f.ToolBtnOpenFirefox.Image IsNot Nothing)
@@ -83,8 +61,8 @@ Public Class SettingsTests
         Assert.Contains("Example", ListTitles(f))
         ' The dialog opened from the tray menu shows what was read back.
         Dim shown() As String = Nothing
-        Assert.Empty(WithOptions(AddressOf f.NICtxMnuSettingOption.PerformClick,
-            Sub(d) shown = {d.combStdBrowser.Text, d.txtPrgFileFirefox.Text}))
+        Assert.Equal({"オプション"}, WithDialogHandlers(AddressOf f.NICtxMnuSettingOption.PerformClick,
+            Options(Sub(d) shown = {d.combStdBrowser.Text, d.txtPrgFileFirefox.Text})))
         Assert.Equal({"IETester - All", exe}, shown)
         CloseMainForm()
     End Sub

@@ -35,24 +35,35 @@ Module TestHelp
     ' whose text is the next answer ("" closes the dialog as its close box does). Returns each
     ' dialog's title and label texts; a dialog beyond the answers is closed and reported too.
     Public Function WithDialogs(ByVal action As Action, ByVal ParamArray answers() As String) As List(Of String)
+        Return WithDialogHandlers(action, answers.Select(Function(answer) ClickButton(answer)).ToArray())
+    End Function
+
+    ' A handler that clicks the dialog's button of that text, or closes the dialog if it has none.
+    Private Function ClickButton(ByVal text As String) As Action(Of Form)
+        Return Sub(dlg)
+                   Dim button As Button = dlg.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text = text)
+                   If button IsNot Nothing Then button.PerformClick() Else dlg.Close()
+               End Sub
+    End Function
+
+    ' Runs the action while handing each modal dialog it opens, in turn, to the next handler;
+    ' a dialog beyond the handlers is closed as its close box does. Returns each dialog's title
+    ' and label texts. The timer stops while a handler runs, so a dialog the handler opens is
+    ' not handed on (the handler can answer it with a WithDialogHandlers of its own).
+    Public Function WithDialogHandlers(ByVal action As Action, ByVal ParamArray handlers() As Action(Of Form)) As List(Of String)
         Dim seen As New List(Of String)
-        Dim pending As New Queue(Of String)(answers)
         Dim timer As New Timer With {.Interval = 100}
         AddHandler timer.Tick,
             Sub()
-                For Each dlg As Form In Application.OpenForms
-                    If dlg.Modal AndAlso dlg.Visible Then
-                        Dim text As String = dlg.Text
-                        For Each c As Control In dlg.Controls
-                            If TypeOf c Is Label Then text &= "|" & c.Text
-                        Next
-                        seen.Add(text)
-                        Dim answer As String = If(pending.Count > 0, pending.Dequeue(), "")
-                        Dim button As Button = dlg.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text = answer)
-                        If button IsNot Nothing Then button.PerformClick() Else dlg.Close()
-                        Exit For
-                    End If
-                Next
+                Dim dlg As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(d) d.Modal AndAlso d.Visible)
+                If dlg Is Nothing Then Return
+                timer.Stop()
+                seen.Add(dlg.Text & String.Concat(dlg.Controls.OfType(Of Label)().Select(Function(l) "|" & l.Text)))
+                Try
+                    If seen.Count <= handlers.Length Then handlers(seen.Count - 1)(dlg) Else dlg.Close()
+                Finally
+                    timer.Start()
+                End Try
             End Sub
         timer.Start()
         Try
