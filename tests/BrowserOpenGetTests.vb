@@ -14,9 +14,7 @@ Public Class BrowserOpenGetTests
     ' A fresh desktop, the main form on a file with the root, a folder "Work" and the site
     ' "Example" (number 2, selected in the list), and the browser's program file set as in Options.
     Private Function Start(ByVal key As String, ByVal exe As String) As Form1
-        desktop = Path.Combine(WorkDir, "desktop-" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(desktop)
-        Environment.SetEnvironmentVariable("WIN32_DESKTOP", desktop)
+        desktop = NewDesktop()
         Dim f As Form1 = StartMainForm(WriteBml("browserOpenGet",
             "0" & vbTab & "D" & vbTab & "-1" & vbTab & "Favorites" & vbTab & "0#0" & vbTab,
             "1" & vbTab & "D" & vbTab & "0" & vbTab & "Work" & vbTab & vbTab & vbTab & "0" & vbTab & "0" & vbTab & "0" & vbTab & "0",
@@ -30,14 +28,7 @@ Public Class BrowserOpenGetTests
 
     ' The lines of a log in the desktop folder, once it has at least n (the stand-ins run apart).
     Private Function Log(ByVal name As String, Optional ByVal n As Integer = 0) As String()
-        Dim p As String = Path.Combine(desktop, name)
-        Dim lines As String() = {}
-        For i As Integer = 1 To 300
-            lines = If(File.Exists(p), File.ReadAllLines(p), New String() {})
-            If lines.Length >= n Then Exit For
-            Thread.Sleep(100)
-        Next
-        Return lines
+        Return WaitLines(desktop, name, n)
     End Function
 
     ' The top-level windows on the desktop, oldest (lowest handle) first.
@@ -71,21 +62,13 @@ Public Class BrowserOpenGetTests
     ' the site it added.
     Private Function GetSite(ByVal item As ToolStripItem, Optional ByVal folder As String = Nothing) As BookmarkList
         Dim before As Integer = BMLsMaxNumber
-        If folder Is Nothing Then
-            Assert.StartsWith("サイト取得|", Assert.Single(WithDialogs(AddressOf item.PerformClick, "OK")))
-        Else
-            Dim timer As New System.Windows.Forms.Timer With {.Interval = 100}
-            AddHandler timer.Tick,
-                Sub()
-                    Dim dlg As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(d) d.Modal AndAlso d.Visible)
-                    Dim getSiteForm As frmGetSite = TryCast(dlg, frmGetSite)
-                    If getSiteForm IsNot Nothing Then getSiteForm.cmbFolder.SelectedItem = folder : getSiteForm.btnOK.PerformClick()
-                    If dlg IsNot Nothing AndAlso getSiteForm Is Nothing Then dlg.Close()
-                End Sub
-            timer.Start()
-            item.PerformClick()
-            timer.Dispose()
-        End If
+        Assert.StartsWith("サイト取得|", Assert.Single(WithDialogHandlers(AddressOf item.PerformClick,
+            Sub(dlg)
+                Dim getSiteForm As frmGetSite = TryCast(dlg, frmGetSite)
+                If getSiteForm Is Nothing Then dlg.Close() : Return
+                If folder IsNot Nothing Then getSiteForm.cmbFolder.SelectedItem = folder
+                getSiteForm.btnOK.PerformClick()
+            End Sub)))
         Assert.Equal(before + 1, BMLsMaxNumber)
         Return CType(BMLs(BMLsMaxNumber), BookmarkList)
     End Function
@@ -197,6 +180,8 @@ Public Class BrowserOpenGetTests
         Retitle("Example Domain - Opera")
         Dim site As BookmarkList = GetSite(f.ToolBtnGetOpera, "Work")
         Assert.Equal(New String() {"Example Domain", Url, "1"}, {site.Title, site.URL, site.Parent.ToString()})
+        ' It goes after the chosen folder, not after the entry selected in the list.
+        Assert.Equal(2, BMLOrder.IndexOf(site.Number))
         Assert.Equal(New String() {site.Title}, ListTitles(f))
         CloseMainForm()
     End Sub

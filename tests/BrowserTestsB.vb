@@ -9,13 +9,8 @@ Imports System.Threading
 Public Class BrowserTestsB
     Implements IDisposable
 
-    Private ReadOnly Desk As String = Path.Combine(Path.GetTempPath(), "solleVo-deskB-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly Desk As String = NewDesktop()
     Private Const A As String = "http://a.example/", B As String = "http://b.example/"
-
-    Public Sub New()
-        Directory.CreateDirectory(Desk)
-        Environment.SetEnvironmentVariable("WIN32_DESKTOP", Desk)
-    End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         CloseMainForm()
@@ -31,16 +26,8 @@ Public Class BrowserTestsB
             "1" & vbTab & "D" & vbTab & "0" & vbTab & "Work" & vbTab & vbTab & vbTab & "0" & vbTab & "0" & vbTab & "0" & vbTab & "0",
             "2" & vbTab & vbTab & "0" & vbTab & "A" & vbTab & A & vbTab & vbTab & "0" & vbTab & "0" & vbTab & "0" & vbTab & "0",
             "3" & vbTab & vbTab & "0" & vbTab & "B" & vbTab & B & vbTab & vbTab & "0" & vbTab & "0" & vbTab & "0" & vbTab & "0")
-        CloseMainForm()
-        Dim ini As String = "[PATH]" & vbCrLf & "BMFP=" & bml & vbCrLf & "[OPTION]" & vbCrLf
-        For Each o As String In options
-            If o.StartsWith("PF") Then o = o.Replace("=", "=" & Path.GetFullPath(Path.Combine(Application.StartupPath, "..", "browsers")) & "/")
-            ini &= o & vbCrLf
-        Next
-        File.WriteAllText(Path.Combine(Application.StartupPath, "setting.ini"), ini)
-        Dim f As Form1 = solleVo.My.MyProject.Forms.Form1
-        Assert.Empty(WithDialogs(AddressOf f.Show))
-        Return f
+        Dim browsers As String = Path.GetFullPath(Path.Combine(Application.StartupPath, "..", "browsers")) & "/"
+        Return StartMainForm(bml, options.Select(Function(o) If(o.StartsWith("PF"), o.Replace("=", "=" & browsers), o)).ToArray())
     End Function
 
     ' Selects entry num in the list, then runs Form1's menu item or button; a list menu item is
@@ -70,17 +57,8 @@ Public Class BrowserTestsB
         Assert.Empty(WithDialogs(Sub() Raise(f.ListView1, "OnDoubleClick", EventArgs.Empty)))
     End Sub
 
-    ' The lines of a log in the desktop folder, once it has count lines (a started stand-in
-    ' writes its line a moment later; two started at once may lose one, so tests wait in between).
     Private Function Log(ByVal name As String, ByVal count As Integer) As String()
-        Dim p As String = Path.Combine(Desk, name)
-        Dim lines() As String = {}
-        For t As Integer = 1 To 300
-            If File.Exists(p) Then lines = File.ReadAllLines(p)
-            If lines.Length >= count Then Exit For
-            Thread.Sleep(50)
-        Next
-        Return lines
+        Return WaitLines(Desk, name, count)
     End Function
 
     ' Waits for a started browser stand-in's window.
@@ -186,22 +164,5 @@ Public Class BrowserTestsB
         Assert.Single(Click(f, 2, "NICtxMnuGetLuna", "OK"))
         Dim added As BookmarkList = CType(BMLs(4), BookmarkList)
         Assert.Equal({"Page C", "http://c.example/"}, {added.Title, added.URL})
-    End Sub
-
-    ' The folder chosen in the Get dialog receives the site, placed after that folder's entries.
-    <Fact>
-    Public Sub GetIntoTheChosenFolder()
-        Dim f As Form1 = Start("CON9=1", "PFN9=navigator.exe")
-        File.WriteAllText(Path.Combine(Desk, "16"), "parent=0" & vbLf & "class=MozillaUIWindowClass" & vbLf & "title=Page C - Netscape Navigator" & vbLf & "text=http://c.example/" & vbLf & "dde=Navigator" & vbLf)
-        Assert.Single(WithDialogHandlers(AddressOf ModNS9.GetNS9,
-                                         Sub(dlg)
-                                             For Each c As Control In dlg.Controls.Find("cmbFolder", True)
-                                                 CType(c, ComboBox).SelectedItem = "Work"
-                                             Next
-                                             dlg.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
-                                         End Sub))
-        Dim added As BookmarkList = CType(BMLs(4), BookmarkList)
-        Assert.Equal({"Page C", "http://c.example/", "1"}, {added.Title, added.URL, CStr(added.Parent)})
-        Assert.Equal(2, BMLOrder.IndexOf(4))
     End Sub
 End Class

@@ -42,25 +42,10 @@ Public Class SearchTests
         lv.GetType().GetMethod(evt, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lv, {EventArgs.Empty})
     End Sub
 
-    ' A fresh desktop folder for the browser stand-ins; returns its launch.log path.
-    Private Shared Function NewDesktop() As String
-        Dim d As String = Path.Combine(Path.GetTempPath(), "solleVo-search-" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(d)
-        Environment.SetEnvironmentVariable("WIN32_DESKTOP", d)
-        Return Path.Combine(d, "launch.log")
-    End Function
-
-    ' Waits for the n-th line of launch.log and returns it.
-    Private Shared Function Launch(ByVal log As String, ByVal n As Integer) As String
-        Dim until As Date = Date.Now.AddSeconds(30)
-        Do
-            If File.Exists(log) Then
-                Dim lines() As String = File.ReadAllLines(log)
-                If lines.Length >= n Then Return lines(n - 1)
-            End If
-            Threading.Thread.Sleep(100)
-        Loop While Date.Now < until
-        Return "(nothing started)"
+    ' Waits for the n-th line of the desktop's launch.log and returns it.
+    Private Shared Function Launch(ByVal desktop As String, ByVal n As Integer) As String
+        Dim lines() As String = WaitLines(desktop, "launch.log", n)
+        Return If(lines.Length >= n, lines(n - 1), "(nothing started)")
     End Function
 
     Private Declare Function XOpenDisplay Lib "libX11.so.6" (ByVal name As IntPtr) As IntPtr
@@ -113,7 +98,7 @@ Public Class SearchTests
 
     <Fact>
     Public Sub DoubleClickOpensASiteInTheDefaultBrowser()
-        Dim log As String = NewDesktop()
+        Dim desktop As String = NewDesktop()
         StartOnSet()
         OptPrgFile("Hide") = Path.Combine(Browsers, "Hidemaru.exe")
         OptPrgFile("IETest") = Path.Combine(Browsers, "IETester.exe")
@@ -137,14 +122,14 @@ Public Class SearchTests
         For n As Integer = 0 To cases.GetLength(0) - 1
             OptCombStdBrowser = cases(n, 0)
             Hit("Wiki Search", "OnDoubleClick")
-            Assert.Equal(cases(n, 0) & ": " & cases(n, 1) & vbTab & cases(n, 2), cases(n, 0) & ": " & Launch(log, n + 1))
+            Assert.Equal(cases(n, 0) & ": " & cases(n, 1) & vbTab & cases(n, 2), cases(n, 0) & ": " & Launch(desktop, n + 1))
         Next
         Finish()
     End Sub
 
     <Fact>
     Public Sub ListMenuOpensTheHitInTheChosenBrowserUnderItsName()
-        Dim log As String = NewDesktop()
+        Dim desktop As String = NewDesktop()
         StartOnSet()
         OptPrgFile("Any1") = Path.Combine(Browsers, "opera.exe")
         OptPrgFile("IETest") = Path.Combine(Browsers, "IETester.exe")
@@ -161,9 +146,9 @@ Public Class SearchTests
         ' The menu opens the hit that the click (right or left) selected in the main window.
         Hit("Wiki Search", "OnClick")
         SearchForm.LVCtxMnuOpenAny1.PerformClick()
-        Assert.Equal("opera.exe" & vbTab & "http://wiki.example.org/search", Launch(log, 1))
+        Assert.Equal("opera.exe" & vbTab & "http://wiki.example.org/search", Launch(desktop, 1))
         SearchForm.LVCtxMnuOpenIETest876.PerformClick()
-        Assert.Equal("IETester.exe" & vbTab & "-ie8 http://wiki.example.org/search -ie7 http://wiki.example.org/search -ie6 http://wiki.example.org/search", Launch(log, 2))
+        Assert.Equal("IETester.exe" & vbTab & "-ie8 http://wiki.example.org/search -ie7 http://wiki.example.org/search -ie6 http://wiki.example.org/search", Launch(desktop, 2))
         Finish()
     End Sub
 
@@ -178,8 +163,7 @@ Public Class SearchTests
         Setting.WriteSetting()
 
         ' Start again on the written settings.
-        CloseMainForm()
-        Assert.Empty(WithDialogs(AddressOf solleVo.My.MyProject.Forms.Form1.Show))
+        RestartMainForm()
         Search("wiki", "全項目", False)
         Assert.Equal(New System.Drawing.Rectangle(40, 500, 640, 320), SearchForm.Bounds)
         Assert.Equal({250, 190, 120}, SearchForm.lvSearchResult.Columns.Cast(Of ColumnHeader).Select(Function(c) c.Width))

@@ -10,14 +10,6 @@ Public Class SettingsTests
                End Sub
     End Function
 
-    ' Shows Form1 as the program starts it, on whatever setting.ini is beside the program.
-    Private Function Restart() As Form1
-        CloseMainForm()
-        Dim f As Form1 = solleVo.My.MyProject.Forms.Form1
-        Assert.Empty(WithDialogs(AddressOf f.Show))
-        Return f
-    End Function
-
     <Fact>
     Public Sub OptionsSetInTheDialogFollowAtOnceAndSurviveARestart()
         Dim p As String = WriteBml("settings", "0" & vbTab & "D" & vbTab & "-1" & vbTab & "Favorites" & vbTab & "0#0" & vbTab,
@@ -49,7 +41,7 @@ Public Class SettingsTests
         SearchForm.Close()
         Assert.Empty(WithDialogs(AddressOf f.MnuFileFinish.PerformClick))
 
-        f = Restart()
+        f = RestartMainForm()
         Assert.Equal(New Drawing.Rectangle(50, 40, 800, 600), f.Bounds)
         Assert.Equal(150, f.ListView1.Columns(1).Width)
         Assert.True(f.chkBoxNewTab.Checked)
@@ -70,14 +62,14 @@ Public Class SettingsTests
     <Fact>
     Public Sub MissingOrPartlyWrittenSettingsFallBackToTheDefaults()
         File.Delete(IniPath)
-        Dim f As Form1 = Restart()
+        Dim f As Form1 = RestartMainForm()
         Assert.Equal(New Drawing.Rectangle(20, 10, 750, 650), f.Bounds)
         Assert.Equal("IE", OptCombStdBrowser)
         Assert.Equal(DefPrgFileIE, OptPrgFile("IE"))
         Assert.False(f.ToolBtnOpenIE.Available)
 
         File.WriteAllText(IniPath, "[LOCATION]" & vbCrLf & "LEFT=120" & vbCrLf & "WIDTH=abc" & vbCrLf & "[OPTION]" & vbCrLf & "COIE=1" & vbCrLf & "CBSB=x" & vbCrLf & "PFI")
-        f = Restart()
+        f = RestartMainForm()
         Assert.Equal(New Drawing.Rectangle(120, 10, 750, 650), f.Bounds)
         Assert.Equal(190, f.ListView1.Columns(0).Width)
         Assert.Equal("IE", OptCombStdBrowser)

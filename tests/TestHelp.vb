@@ -13,11 +13,19 @@ Module TestHelp
         Return p
     End Function
 
-    ' Points setting.ini beside the program at the file as the last one opened, then shows a new
-    ' default instance of Form1, so that Form1_Load reads the settings and that file.
-    Public Function StartMainForm(ByVal bmlPath As String) As Form1
+    ' Points setting.ini beside the program at the file as the last one opened, with the given
+    ' [OPTION] lines ("KEY=value"), then shows a new default instance of Form1, so that Form1_Load
+    ' reads the settings and that file.
+    Public Function StartMainForm(ByVal bmlPath As String, ByVal ParamArray optionLines() As String) As Form1
+        File.WriteAllText(Path.Combine(Application.StartupPath, "setting.ini"), "[PATH]" & vbCrLf & "BMFP=" & bmlPath & vbCrLf &
+                          "[OPTION]" & vbCrLf & String.Concat(optionLines.Select(Function(l) l & vbCrLf)))
+        Return RestartMainForm()
+    End Function
+
+    ' Shows a new default instance of Form1 as the program starts it, on whatever setting.ini is
+    ' beside the program.
+    Public Function RestartMainForm() As Form1
         CloseMainForm()
-        File.WriteAllText(Path.Combine(Application.StartupPath, "setting.ini"), "[PATH]" & vbCrLf & "BMFP=" & bmlPath & vbCrLf)
         Dim f As Form1 = solleVo.My.MyProject.Forms.Form1
         Assert.Empty(WithDialogs(AddressOf f.Show))
         Return f
@@ -73,6 +81,27 @@ Module TestHelp
             timer.Dispose()
         End Try
         Return seen
+    End Function
+
+    ' Makes a fresh desktop folder for the user32 and browser stand-ins the current one.
+    Public Function NewDesktop() As String
+        Dim d As String = Path.Combine(WorkDir, "desktop-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(d)
+        Environment.SetEnvironmentVariable("WIN32_DESKTOP", d)
+        Return d
+    End Function
+
+    ' The lines of a log in the desktop folder, once it has at least count of them (a started
+    ' stand-in writes its line a moment later); after 30 s, whatever it has.
+    Public Function WaitLines(ByVal desktop As String, ByVal name As String, ByVal count As Integer) As String()
+        Dim p As String = Path.Combine(desktop, name)
+        Dim lines() As String = {}
+        For t As Integer = 1 To 300
+            If File.Exists(p) Then lines = File.ReadAllLines(p)
+            If lines.Length >= count Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Return lines
     End Function
 
     ' Texts of the tree's nodes, depth first, as "parent/child" paths.
