@@ -982,6 +982,7 @@ Public Class Setting
         PosCw3 = Form1.ListView1.Columns(2).Width.ToString
 
         If ModCom.SearchForm Is Nothing = False AndAlso ModCom.SearchForm.IsDisposed = False Then
+            ModCom.SearchForm.Close()
         End If
 
         'フルスクリーンモードのフォーム位置やサイズを取得

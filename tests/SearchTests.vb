@@ -159,10 +159,10 @@ Public Class SearchTests
         SearchForm.SetBounds(40, 500, 640, 320)
         SearchForm.lvSearchResult.Columns(0).Width = 250
         SearchForm.lvSearchResult.Columns(2).Width = 120
-        SearchForm.btnCancel.PerformClick()
-        Setting.WriteSetting()
+        ' Quit with the window still open (not saving the bookmarks, should an earlier test have
+        ' changed them), then start again on the written settings.
+        WithDialogs(AddressOf solleVo.My.MyProject.Forms.Form1.Close, "いいえ")
 
-        ' Start again on the written settings.
         RestartMainForm()
         Search("wiki", "全項目", False)
         Assert.Equal(New System.Drawing.Rectangle(40, 500, 640, 320), SearchForm.Bounds)

@@ -13,4 +13,32 @@ Public Class StartTests
         Assert.Contains("Example", ListTitles(f))
         CloseMainForm()
     End Sub
+
+    <Fact>
+    Public Sub SecondStartEndsAtOnceAndLeavesTheFirstRunning()
+        ' Both starts get a new temporary folder of their own, where the first leaves the pipe
+        ' that the second finds it by.
+        Dim tmp As String = Path.Combine(WorkDir, "single")
+        If Directory.Exists(tmp) Then Directory.Delete(tmp, True)
+        Directory.CreateDirectory(tmp)
+        Dim info As New ProcessStartInfo(Path.Combine(Application.StartupPath, "solleVo.exe")) With {.UseShellExecute = False}
+        info.EnvironmentVariables("TMPDIR") = tmp
+
+        Using first As Process = Process.Start(info)
+            Try
+                For t As Integer = 1 To 300
+                    If Directory.GetFiles(tmp, "CoreFxPipe_*").Length > 0 Then Exit For
+                    Threading.Thread.Sleep(100)
+                Next
+                Using second As Process = Process.Start(info)
+                    Assert.True(second.WaitForExit(10000))
+                    Assert.Equal(0, second.ExitCode)
+                End Using
+                Threading.Thread.Sleep(1000)
+                Assert.False(first.HasExited)
+            Finally
+                If Not first.HasExited Then first.Kill()
+            End Try
+        End Using
+    End Sub
 End Class

@@ -3,11 +3,11 @@
 ''' </summary>
 Module TestHelp
 
-    Public ReadOnly WorkDir As String = Path.Combine(Path.GetTempPath(), "solleVo-tests")
+    ' The folder the tests write their files in, made when the tests first use it.
+    Public ReadOnly WorkDir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "solleVo-tests")).FullName
 
     ' Writes a bookmark file (one record a line, columns joined by tabs) and returns its path.
     Public Function WriteBml(ByVal name As String, ByVal ParamArray records() As String) As String
-        Directory.CreateDirectory(WorkDir)
         Dim p As String = Path.Combine(WorkDir, name & ".bml")
         File.WriteAllText(p, String.Join(vbCrLf, records) & vbCrLf)
         Return p
