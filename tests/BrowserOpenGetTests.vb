@@ -45,10 +45,12 @@ Public Class BrowserOpenGetTests
         Next
     End Sub
 
-    ' Gives the first browser window a page title, so that Get's title and address differ.
-    Private Sub Retitle(ByVal title As String)
+    ' Gives the first browser window a page title, so that Get's title and address differ, and
+    ' if given, another address.
+    Private Sub Retitle(ByVal title As String, Optional ByVal address As String = Nothing)
         Dim p As String = Windows()(0)
-        File.WriteAllLines(p, File.ReadAllLines(p).Select(Function(l) If(l.StartsWith("title="), "title=" & title, l)))
+        File.WriteAllLines(p, File.ReadAllLines(p).Select(Function(l) If(l.StartsWith("title="), "title=" & title,
+            If(address IsNot Nothing AndAlso l.StartsWith("text="), "text=" & address, l))))
     End Sub
 
     ' The visit count of "Example"; its visit time is set too.
@@ -92,9 +94,10 @@ Public Class BrowserOpenGetTests
         Assert.Single(Log("launch.log"))
         Assert.Equal(3, Visits())
 
-        Retitle("Example Domain - Windows Internet Explorer")
+        ' The address comes over DDE in Shift_JIS; its Japanese part is escaped as UTF-8.
+        Retitle("Example Domain - Windows Internet Explorer", "http://ie.example/日本")
         Dim site As BookmarkList = GetSite(f.ToolBtnGetIE)
-        Assert.Equal(New String() {"Example Domain", Url, "0"}, {site.Title, site.URL, site.Parent.ToString()})
+        Assert.Equal(New String() {"Example Domain", "http://ie.example/%E6%97%A5%E6%9C%AC", "0"}, {site.Title, site.URL, site.Parent.ToString()})
         CloseMainForm()
     End Sub
 

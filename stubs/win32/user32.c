@@ -13,15 +13,17 @@
  * handle order; files whose name is not a number are not windows.
  *
  * DDE: DdeConnect joins the first top-level window whose dde value is the service (case
- * ignored). XTYP_REQUEST on topic WWW_GetWindowInfo answers "<text>","<title>" (with a NUL),
+ * ignored). XTYP_REQUEST on topic WWW_GetWindowInfo answers "<text>","<title>" (with a NUL)
+ * in CP932 (Shift_JIS), as a browser on Japanese Windows answers in the system code page,
  * WWW_OpenURL sets the window's text and title to the URL in the item ("url",,... : the
  * browser goes to the page, and the URL stands for its title) and answers the window id (the
  * handle as 4 bytes), WWW_Activate answers the window id. Every transaction is appended to
  * <desktop>/dde.log as "service<TAB>topic<TAB>item". keybd_event appends "vk<TAB>flags" (both
  * decimal) to <desktop>/keys.log. The other calls act on nothing.
- * ANSI strings are UTF-8 here.
+ * Other ANSI strings are UTF-8 here.
  */
 #include <dirent.h>
+#include <iconv.h>
 #include <stdint.h>
 #include <stdio.h>
 #include <stdlib.h>
@@ -459,9 +461,15 @@ struct data *DdeClientTransaction(unsigned char pData, uint32_t cbData, struct c
     struct data *d = NULL;
     if (!strcasecmp(c->topic, "WWW_GetWindowInfo")) {
         size_t size = strlen(w.text) + strlen(w.title) + 6;
-        char *answer = malloc(size);
+        char *answer = malloc(size), *cp932 = calloc(1, size), *in = answer, *out = cp932;
         snprintf(answer, size, "\"%s\",\"%s\"", w.text, w.title);
-        d = make_data(answer, (uint32_t)strlen(answer) + 1);
+        /* CF_TEXT in CP932, which is never longer than the UTF-8 it comes from. */
+        size_t left = strlen(answer), room = size - 1;
+        iconv_t cd = iconv_open("CP932//TRANSLIT", "UTF-8");
+        iconv(cd, &in, &left, &out, &room);
+        iconv_close(cd);
+        d = make_data(cp932, (uint32_t)(out - cp932) + 1);
+        free(cp932);
         free(answer);
     } else if (!strcasecmp(c->topic, "WWW_OpenURL")) {
         /* The item is "url",,0xFFFFFFFF,0x0,,, (the URL may also come unquoted). */
