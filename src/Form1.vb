@@ -20,15 +20,12 @@ Partial Public Class Form1
 
         'ツリーコントロールとイメージコントロールをセットする
         PictureBox1.Parent = TreeView1
-        ' Parenting these picture boxes to the tree or list makes their positions relative to that
-        ' control and draws them on top of it.
+        ' Parenting these picture boxes to the tree makes their positions relative to it and draws
+        ' them on top of it. PictureBox5..8 stay on the form in front of the list: under Mono a
+        ' control inside a ListView that was hidden and shown again is never painted.
         PictureBox2.Parent = TreeView1
         PictureBox3.Parent = TreeView1
         PictureBox4.Parent = TreeView1
-        PictureBox5.Parent = ListView1
-        PictureBox6.Parent = ListView1
-        PictureBox7.Parent = ListView1
-        PictureBox8.Parent = ListView1
 
         SearchForm.Dispose()
 

@@ -2,13 +2,18 @@ Imports System.Windows.Forms
 
 ''' <summary>
 ''' The ListView twin of TreeNodeMarker. Every method drives PictureBox5..8 on the Form1 default
-''' instance, which Form1_Load parents to ListView1.
+''' instance, which stand on the form in front of ListView1.
 ''' </summary>
 Public Class LVItemMarker
+    ' The item's bounds, from the list's coordinates into those of the form.
+    Private Function ToForm(ByVal lv As ListView, ByVal itemRect As Drawing.Rectangle) As Drawing.Rectangle
+        Return Form1.PictureBox5.Parent.RectangleToClient(lv.RectangleToScreen(itemRect))
+    End Function
+
     Public Sub DrawUpperMarker(ByVal lv As ListView, _
                                ByVal item As ListViewItem)
         ' 移動先となるアイテムのBound情報を取得
-        Dim itemRect As Drawing.Rectangle = item.Bounds
+        Dim itemRect As Drawing.Rectangle = ToForm(lv, item.Bounds)
         Dim PictureBoxRight As PictureBox = Form1.PictureBox5     ' 上部オブジェクト
         Dim PictureBoxLeft As PictureBox = Form1.PictureBox6      ' 下部オブジェクト
         Dim PictureBoxTop As PictureBox = Form1.PictureBox7       ' 左肩オブジェクト
@@ -17,7 +22,7 @@ Public Class LVItemMarker
         ' アイテムの上部に移動先を示すマーカを出す
         With PictureBoxRight
             .BackColor = Drawing.Color.LimeGreen
-            .SetBounds(itemRect.Left, itemRect.Top, lv.ClientSize.Width - itemRect.Left, 1)
+            .SetBounds(itemRect.Left, itemRect.Top, lv.ClientSize.Width - item.Bounds.Left, 1)
             .Visible = True
         End With
         PictureBoxLeft.Visible = False
@@ -27,7 +32,7 @@ Public Class LVItemMarker
 
     Public Sub DrawLowerMarker(ByVal lv As ListView, _
                                ByVal item As ListViewItem)
-        Dim itemRect As Drawing.Rectangle = item.Bounds
+        Dim itemRect As Drawing.Rectangle = ToForm(lv, item.Bounds)
         Dim PictureBoxRight As PictureBox = Form1.PictureBox5     ' 上部オブジェクト
         Dim PictureBoxLeft As PictureBox = Form1.PictureBox6      ' 下部オブジェクト
         Dim PictureBoxTop As PictureBox = Form1.PictureBox7       ' 左肩オブジェクト
@@ -36,7 +41,7 @@ Public Class LVItemMarker
         ' アイテムの下部に移動先を示すマーカを出す
         With PictureBoxRight
             .BackColor = Drawing.Color.LimeGreen
-            .SetBounds(itemRect.Left, itemRect.Bottom, lv.ClientSize.Width - itemRect.Left, 1)
+            .SetBounds(itemRect.Left, itemRect.Bottom, lv.ClientSize.Width - item.Bounds.Left, 1)
             .Visible = True
         End With
         PictureBoxLeft.Visible = False
@@ -47,7 +52,7 @@ Public Class LVItemMarker
     Public Sub DrawSelfMarker(ByVal lv As ListView, _
                               ByVal item As ListViewItem)
         ' 自身（フォルダ）へのドロップ
-        Dim itemRect As Drawing.Rectangle = item.Bounds
+        Dim itemRect As Drawing.Rectangle = ToForm(lv, item.Bounds)
         Dim PictureBoxRight As PictureBox = Form1.PictureBox5     ' 上部オブジェクト
         Dim PictureBoxLeft As PictureBox = Form1.PictureBox6      ' 下部オブジェクト
         Dim PictureBoxTop As PictureBox = Form1.PictureBox7       ' 左肩オブジェクト

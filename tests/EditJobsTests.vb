@@ -68,6 +68,22 @@ Public Class EditJobsTests
         Return e.Effect
     End Function
 
+    ' The colour on the screen at a point of the form, once the form has painted (a box just
+    ' shown is mapped only once the events are handled).
+    Private Shared Function ScreenColor(ByVal f As Form, ByVal pt As Point) As Integer
+        For i As Integer = 1 To 5
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        Next
+        f.Refresh()
+        Using bmp As New Bitmap(1, 1)
+            Using g As Graphics = Graphics.FromImage(bmp)
+                g.CopyFromScreen(pt, Point.Empty, New Size(1, 1))
+            End Using
+            Return bmp.GetPixel(0, 0).ToArgb()
+        End Using
+    End Function
+
     Private Shared Function Middle(ByVal r As Rectangle) As Point
         Return New Point(r.Left + r.Width \ 2, r.Top + r.Height \ 2)
     End Function
@@ -223,7 +239,14 @@ Public Class EditJobsTests
         f.TreeView1.SelectedNode = Node(f, 0)
         SelectOnly(f, "Second")
         Dim r As Rectangle = Item(f, "Example").Bounds
-        Assert.Equal(DragDropEffects.Move, Drag(f.ListView1, Item(f, "Second"), New Point(r.Left + 5, r.Top + 2), seeMarks))
+        ' The line above Example is drawn on its top edge.
+        Dim shown As Integer
+        Assert.Equal(DragDropEffects.Move, Drag(f.ListView1, Item(f, "Second"), New Point(r.Left + 5, r.Top + 2),
+                                                Sub()
+                                                    seeMarks()
+                                                    shown = ScreenColor(f, f.ListView1.PointToScreen(New Point(r.Left + 20, r.Top)))
+                                                End Sub))
+        Assert.Equal(Color.LimeGreen.ToArgb(), shown)
         Assert.Equal({"Home", "Second", "Example"}, ListTitles(f))
         SelectOnly(f, "Example")
         Assert.Equal(DragDropEffects.Move, Drag(f.TreeView1, Item(f, "Example"), Middle(Node(f, 1).Bounds), seeMarks))
