@@ -15,5 +15,9 @@ done
 # The runner is copied beside the tests, so that Application.StartupPath (where setting.ini
 # lives) is build/tests.
 cp "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net48/* "$OUT/tests/"
+# The tests get a HOME of their own: Mono's file dialogs keep their last folder in ~/.mono and,
+# when that folder is gone, stop at a message that ~/Desktop does not exist.
+rm -rf "$OUT/tests/home"
+mkdir -p "$OUT/tests/home/Desktop"
 cd "$OUT/tests"
-MONO_IOMAP=all xvfb-run -a mono xunit.console.exe solleVo.Tests.dll -parallel none -noshadow
+HOME="$OUT/tests/home" MONO_IOMAP=all xvfb-run -a mono xunit.console.exe solleVo.Tests.dll -parallel none -noshadow
