@@ -85,7 +85,7 @@ Public Class ClsAPI
     Public Declare Function SHGetFileInfo Lib "shell32" Alias "SHGetFileInfo" (ByVal pszPath As String, ByVal dwFileAttributes As UInteger, ByRef psfi As SHFILEINFO, ByVal cbFileInfo As UInteger, ByVal uFlags As UInteger) As IntPtr
     Public Structure SHFILEINFO
         Public hIcon As IntPtr
-        Public iIcon As IntPtr
+        Public iIcon As Integer
         Public dwAttributes As Integer
         ''' <summary>
         ''' These sizes must match the native SHFILEINFO layout, or every field after them is read
@@ -104,14 +104,14 @@ Public Class ClsAPI
     ''' With both filter bounds zero every message matches, and PM_NOREMOVE leaves the message in
     ''' the queue.
     ''' </summary>
-    Public Declare Function PeekMessage Lib "user32" Alias "PeekMessageA" (ByRef lpMsg As MSG, ByVal hWnd As Integer, ByVal wMsgFilterMin As UInteger, ByVal wMsgFilterMax As UInteger, ByVal wRemoveMsg As UInteger) As Boolean
+    Public Declare Function PeekMessage Lib "user32" Alias "PeekMessageA" (ByRef lpMsg As MSG, ByVal hWnd As IntPtr, ByVal wMsgFilterMin As UInteger, ByVal wMsgFilterMax As UInteger, ByVal wRemoveMsg As UInteger) As Boolean
     Public Const PM_REMOVE As Integer = &H1
     Public Const PM_NOREMOVE As Integer = &H0
     Public Structure MSG
-        Public hWnd As Integer
+        Public hWnd As IntPtr
         Public messageID As Integer
-        Public wParam As Integer
-        Public lParam As Integer
+        Public wParam As IntPtr
+        Public lParam As IntPtr
         Public time As Integer
         Public pt As POINTAPI
     End Structure

@@ -423,8 +423,8 @@ Partial Public Class Form1
         'タイマーを開始するか再計時
         Timer2.Start()
 
-        'ドラッグされているデータがListViewなら
-        If e.Data.GetDataPresent(GetType(ListView)) Then
+        'ドラッグされているデータがListViewItemなら
+        If e.Data.GetDataPresent(GetType(ListViewItem)) Then
             'ドラッグ移動動作を表示
             e.Effect = DragDropEffects.Move
         End If

@@ -119,6 +119,7 @@ Partial Public Class Form1
         If EditBMLsCount > 0 AndAlso BMLs.Count > 0 Then
             Dim objConfSave As New frmFinConfSave()
             objResult = objConfSave.ShowDialog(CType(Me, IWin32Window))
+            objConfSave.Dispose()
 
             If objResult = System.Windows.Forms.DialogResult.Yes Then
                 'ファイルを保存して終了

@@ -557,6 +557,10 @@ Partial Module ModCom
 
                     elCount += 1
                 Loop
+                ' A file without even the root line holds no bookmark set.
+                If elCount = 0 Then
+                    retVal = False
+                End If
             Catch ex1 As InvalidCastException
                 retVal = False
             Catch ex2 As ArgumentException

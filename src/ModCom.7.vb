@@ -466,6 +466,7 @@ Partial Module ModCom
             '使用するプラグインやアイコンを反映する
             SetToolBtnIcon()
         End If
+        Form.Dispose()
     End Sub
 
 End Module

@@ -290,9 +290,9 @@ Partial Module ModCom
     Public Sub PkMsg(ByVal hWnd As IntPtr)
         Dim uMsg As MSG = Nothing
         Do
-        Loop While PeekMessage(uMsg, hWnd.ToInt32, &H100, &H108, 1)
+        Loop While PeekMessage(uMsg, hWnd, &H100, &H108, 1)
         Do
-        Loop While PeekMessage(uMsg, hWnd.ToInt32, &H200, &H20A, 1)
+        Loop While PeekMessage(uMsg, hWnd, &H200, &H20A, 1)
     End Sub
 
 End Module

@@ -958,21 +958,21 @@ Public Class Setting
         PosHeight = Form1.Height.ToString
         PosSpW = Form1.TreeView1.Width.ToString
 
-        ' Nothing at all is written when any of these is negative, so options, program paths and
-        ' registered files changed in this session are also not saved. On Windows a minimized
-        ' window reports its location as -32000, -32000, and a window moved partly past the left
-        ' or top edge of the primary screen also has a negative coordinate. In both cases the
-        ' whole file is left untouched.
+        ' The window's place and size are not written when any of these is negative; the other
+        ' settings still are. On Windows a minimized window reports its location as -32000,
+        ' -32000, and a window moved partly past the left or top edge of the primary screen also
+        ' has a negative coordinate. In both cases the stored place and size are kept.
+        Dim keepPlace As Boolean = False
         If Form1.Location.X < 0 Then
-            Exit Sub
+            keepPlace = True
         ElseIf Form1.Location.Y < 0 Then
-            Exit Sub
+            keepPlace = True
         ElseIf Form1.Width < 0 Then
-            Exit Sub
+            keepPlace = True
         ElseIf Form1.Height < 0 Then
-            Exit Sub
+            keepPlace = True
         ElseIf Form1.TreeView1.Width < 0 Then
-            Exit Sub
+            keepPlace = True
         End If
 
         ' Columns 0 to 2 are the three added in ReadSetting. If fewer than three columns exist,
@@ -1113,11 +1113,13 @@ Public Class Setting
         ' leaves the keys after it with their old values.
         Try
             'サイズを書き込み
-            ClsAPI.SetINIValue(PosLeft, "LEFT", "LOCATION", SettingFilePath)             '初期表示位置LEFT
-            ClsAPI.SetINIValue(PosTop, "TOP", "LOCATION", SettingFilePath)               '初期表示位置TOP
-            ClsAPI.SetINIValue(PosWidth, "WIDTH", "LOCATION", SettingFilePath)           '初期表示ウィンドウ幅(全体)
-            ClsAPI.SetINIValue(PosHeight, "HEIGHT", "LOCATION", SettingFilePath)         '初期表示ウィンドウ高さ(全体)
-            ClsAPI.SetINIValue(PosSpW, "TWIDTH", "LOCATION", SettingFilePath)            '初期表示ウィンドウ幅(ディレクトリ)
+            If Not keepPlace Then
+                ClsAPI.SetINIValue(PosLeft, "LEFT", "LOCATION", SettingFilePath)             '初期表示位置LEFT
+                ClsAPI.SetINIValue(PosTop, "TOP", "LOCATION", SettingFilePath)               '初期表示位置TOP
+                ClsAPI.SetINIValue(PosWidth, "WIDTH", "LOCATION", SettingFilePath)           '初期表示ウィンドウ幅(全体)
+                ClsAPI.SetINIValue(PosHeight, "HEIGHT", "LOCATION", SettingFilePath)         '初期表示ウィンドウ高さ(全体)
+                ClsAPI.SetINIValue(PosSpW, "TWIDTH", "LOCATION", SettingFilePath)            '初期表示ウィンドウ幅(ディレクトリ)
+            End If
             ClsAPI.SetINIValue(PosCw1, "LCW1", "LOCATION", SettingFilePath)              '初期表示カラム幅1
             ClsAPI.SetINIValue(PosCw2, "LCW2", "LOCATION", SettingFilePath)              '初期表示カラム幅2
             ClsAPI.SetINIValue(PosCw3, "LCW3", "LOCATION", SettingFilePath)              '初期表示カラム幅3

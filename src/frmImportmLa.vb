@@ -27,7 +27,7 @@ Public Class frmImportmLa
             ' Preselect only a file that exists. Otherwise clear both, which also drops the
             ' "OpenFileDialog1" name the designer sets.
             If Not String.IsNullOrEmpty(target) AndAlso System.IO.File.Exists(target) Then
-                .InitialDirectory = target
+                .InitialDirectory = System.IO.Path.GetDirectoryName(target)
 
                 .FileName = target
             Else

@@ -1086,10 +1086,12 @@ Public Class frmSearch
     Private Sub frmSearch_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 
         ' frmSearchウインドウの最後の状態を保持
-        FSWin("left") = Me.Location.X.ToString
-        FSWin("top") = Me.Location.Y.ToString
-        FSWin("width") = Me.Width.ToString
-        FSWin("height") = Me.Height.ToString
+        ' A minimized or maximized window keeps its normal place and size in RestoreBounds.
+        Dim place As Rectangle = If(Me.WindowState = FormWindowState.Normal, Me.Bounds, Me.RestoreBounds)
+        FSWin("left") = place.X.ToString
+        FSWin("top") = place.Y.ToString
+        FSWin("width") = place.Width.ToString
+        FSWin("height") = place.Height.ToString
 
         ' 検索結果欄のカラム幅設定
         FSWin("lvColWidth1") = lvSearchResult.Columns.Item(0).Width.ToString

@@ -178,6 +178,14 @@ Public Class BookmarkFileTests
         File.Copy(copy & ".bml", wrong, True)
         Dim seen As List(Of String) = WithDialogHandlers(AddressOf f.MnuFileOpen.PerformClick, PickFile(wrong))
         Assert.Contains("ファイル形式が違います ", seen.Last())
+
+        ' An empty file is no bookmark set: the read fails and the open set stays.
+        Dim empty As String = Path.Combine(WorkDir, "bf-empty.bml")
+        File.WriteAllText(empty, "")
+        seen = WithDialogHandlers(AddressOf f.MnuFileOpen.PerformClick, PickFile(empty))
+        Assert.Contains("読込みエラーが発生しました", seen.Last())
+        Assert.Equal(3, TreePaths(f).Count)
+        Assert.Equal(copy & ".bml", BMLFilePath)
         CloseMainForm()
     End Sub
 

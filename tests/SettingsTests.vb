@@ -56,6 +56,15 @@ Public Class SettingsTests
         Assert.Equal({"オプション"}, WithDialogHandlers(AddressOf f.NICtxMnuSettingOption.PerformClick,
             Options(Sub(d) shown = {d.combStdBrowser.Text, d.txtPrgFileFirefox.Text})))
         Assert.Equal({"IETester - All", exe}, shown)
+
+        ' Quitting with the window partly past the left edge keeps its stored place and still
+        ' saves the rest.
+        f.Left = -30
+        f.chkBoxNewTab.Checked = False
+        Assert.Empty(WithDialogs(AddressOf f.MnuFileFinish.PerformClick))
+        f = RestartMainForm()
+        Assert.Equal(New Drawing.Rectangle(50, 40, 800, 600), f.Bounds)
+        Assert.False(f.chkBoxNewTab.Checked)
         CloseMainForm()
     End Sub
 

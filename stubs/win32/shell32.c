@@ -10,11 +10,11 @@
 #include <string.h>
 #include <sys/stat.h>
 
-/* SHFILEINFO as ClsAPI declares it and Mono marshals it (iIcon is an IntPtr there; the strings
-   are ANSI ByValTStr): 360 bytes. */
+/* SHFILEINFO as Windows lays it out and ClsAPI declares it (the strings are ANSI ByValTStr):
+   360 bytes on 64 bits. */
 typedef struct {
     void *hIcon;
-    intptr_t iIcon;
+    int32_t iIcon;
     int32_t dwAttributes;
     char szDisplayName[260];
     char szTypeName[80];

@@ -295,7 +295,7 @@ int IsIconic(HWND hwnd)
 }
 
 /* No message is ever queued. */
-int PeekMessageA(void *msg, int hwnd, uint32_t filterMin, uint32_t filterMax, uint32_t remove)
+int PeekMessageA(void *msg, void *hwnd, uint32_t filterMin, uint32_t filterMax, uint32_t remove)
 {
     return 0;
 }
