@@ -199,7 +199,7 @@ Module ModChrome
         ClsAPI.GetClassName(hWnd, sbWndClass, 10000)
         Dim sbWndURL As New Text.StringBuilder()
         sbWndURL.Capacity = 10000
-        ClsAPI.SendMessage(hWnd, 13, CType(10000, IntPtr), sbWndURL)
+        ClsAPI.SendMessage(hWnd, WM_GETTEXT, CType(10000, IntPtr), sbWndURL)
 
         If sbWndClass.ToString = ChildClassNameChrome OrElse sbWndClass.ToString = ChildClassNameChrome13 Then
             '13以降

@@ -34,7 +34,7 @@ Partial Module ModCom
                 'アイコンを取得
                 r = ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
                                 System.Runtime.InteropServices.Marshal.SizeOf(SHFIF), _
-                                &H101)
+                                ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
                 ' Each ToBitmap call below returns a new Bitmap, so every button and menu item
                 ' gets its own image rather than sharing one.
                 fileIcon = Icon.FromHandle(SHFIF.hIcon)
@@ -90,7 +90,7 @@ Partial Module ModCom
                 'アイコンを取得
                 r = ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
                                 System.Runtime.InteropServices.Marshal.SizeOf(SHFIF), _
-                                &H101)
+                                ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
                 fileIcon = Icon.FromHandle(SHFIF.hIcon)
                 'ツールバーアイコン設定
                 Form1.ToolBtnOpenFirefox.Image = fileIcon.ToBitmap
@@ -133,7 +133,7 @@ Partial Module ModCom
                 'アイコンを取得
                 r = ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
                                 System.Runtime.InteropServices.Marshal.SizeOf(SHFIF), _
-                                &H101)
+                                ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
                 fileIcon = Icon.FromHandle(SHFIF.hIcon)
                 'ツールバーアイコン設定
                 Form1.ToolBtnOpenNS9.Image = fileIcon.ToBitmap
@@ -176,7 +176,7 @@ Partial Module ModCom
                 'アイコンを取得
                 r = ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
                                 System.Runtime.InteropServices.Marshal.SizeOf(SHFIF), _
-                                &H101)
+                                ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
                 fileIcon = Icon.FromHandle(SHFIF.hIcon)
                 'ツールバーアイコン設定
                 Form1.ToolBtnOpenNS7.Image = fileIcon.ToBitmap
@@ -219,7 +219,7 @@ Partial Module ModCom
                 'アイコンを取得
                 r = ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
                                 System.Runtime.InteropServices.Marshal.SizeOf(SHFIF), _
-                                &H101)
+                                ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
                 fileIcon = Icon.FromHandle(SHFIF.hIcon)
                 'ツールバーアイコン設定
                 Form1.ToolBtnOpenNS4.Image = fileIcon.ToBitmap
@@ -262,7 +262,7 @@ Partial Module ModCom
                 'アイコンを取得
                 r = ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
                                 System.Runtime.InteropServices.Marshal.SizeOf(SHFIF), _
-                                &H101)
+                                ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
                 fileIcon = Icon.FromHandle(SHFIF.hIcon)
                 'ツールバーアイコン設定
                 Form1.ToolBtnOpenOpera.Image = fileIcon.ToBitmap
@@ -305,7 +305,7 @@ Partial Module ModCom
                 'アイコンを取得
                 r = ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
                                 System.Runtime.InteropServices.Marshal.SizeOf(SHFIF), _
-                                &H101)
+                                ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
                 fileIcon = Icon.FromHandle(SHFIF.hIcon)
                 'ツールバーアイコン設定
                 Form1.ToolBtnOpenSleipnir.Image = fileIcon.ToBitmap
@@ -348,7 +348,7 @@ Partial Module ModCom
                 'アイコンを取得
                 r = ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
                                 System.Runtime.InteropServices.Marshal.SizeOf(SHFIF), _
-                                &H101)
+                                ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
                 fileIcon = Icon.FromHandle(SHFIF.hIcon)
                 'ツールバーアイコン設定
                 Form1.ToolBtnOpenLuna.Image = fileIcon.ToBitmap
@@ -391,7 +391,7 @@ Partial Module ModCom
                 'アイコンを取得
                 r = ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
                                 System.Runtime.InteropServices.Marshal.SizeOf(SHFIF), _
-                                &H101)
+                                ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
                 fileIcon = Icon.FromHandle(SHFIF.hIcon)
                 'ツールバーアイコン設定
                 Form1.ToolBtnOpenChrome.Image = fileIcon.ToBitmap
@@ -435,7 +435,7 @@ Partial Module ModCom
                 'アイコンを取得
                 r = ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
                                 System.Runtime.InteropServices.Marshal.SizeOf(SHFIF), _
-                                &H101)
+                                ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
                 fileIcon = Icon.FromHandle(SHFIF.hIcon)
                 'ツールバーアイコン設定
                 Form1.ToolBtnOpenSM.Image = fileIcon.ToBitmap
@@ -478,7 +478,7 @@ Partial Module ModCom
                 'アイコンを取得
                 r = ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
                                 System.Runtime.InteropServices.Marshal.SizeOf(SHFIF), _
-                                &H101)
+                                ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
                 fileIcon = Icon.FromHandle(SHFIF.hIcon)
                 'ツールバーアイコン設定
                 Form1.ToolBtnOpenSafari.Image = fileIcon.ToBitmap
@@ -523,7 +523,7 @@ Partial Module ModCom
                 'アイコンを取得
                 r = ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
                                 System.Runtime.InteropServices.Marshal.SizeOf(SHFIF), _
-                                &H101)
+                                ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
                 fileIcon = Icon.FromHandle(SHFIF.hIcon)
                 'ツールバーアイコン設定
                 Form1.ToolBtnOpenHide.Image = fileIcon.ToBitmap
@@ -558,7 +558,7 @@ Partial Module ModCom
                 'アイコンを取得
                 r = ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
                                 System.Runtime.InteropServices.Marshal.SizeOf(SHFIF), _
-                                &H101)
+                                ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
                 fileIcon = Icon.FromHandle(SHFIF.hIcon)
                 'ツールバーアイコン設定
                 Form1.ToolBtnOpenIETestDef.Image = fileIcon.ToBitmap
@@ -754,7 +754,7 @@ Partial Module ModCom
                 'アイコンを取得
                 r = ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
                                 System.Runtime.InteropServices.Marshal.SizeOf(SHFIF), _
-                                &H101)
+                                ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
                 fileIcon = Icon.FromHandle(SHFIF.hIcon)
                 'ツールバーアイコン設定
                 Form1.ToolBtnOpenAny1.Image = fileIcon.ToBitmap
@@ -805,7 +805,7 @@ Partial Module ModCom
                 'アイコンを取得
                 r = ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
                                 System.Runtime.InteropServices.Marshal.SizeOf(SHFIF), _
-                                &H101)
+                                ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
                 fileIcon = Icon.FromHandle(SHFIF.hIcon)
                 'ツールバーアイコン設定
                 Form1.ToolBtnOpenAny2.Image = fileIcon.ToBitmap

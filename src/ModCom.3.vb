@@ -63,7 +63,7 @@ Partial Module ModCom
 
         ' BMLOrder must be non-empty and hold the root at index 0. It is read unconditionally.
         bml = CType(BMLs.Item(BMLOrder.Item(0)), BookmarkList)
-        tn = Form1.TreeView1.Nodes.Add(bml.Number.ToString, bml.Title, 0, 1)
+        tn = Form1.TreeView1.Nodes.Add(bml.Number.ToString, bml.Title, ItemImage.ClosedFolder, ItemImage.OpenedFolder)
         tn.Tag = NodeItemType.Folder
 
         For i = 1 To BMLOrder.Count - 1
@@ -82,7 +82,7 @@ Partial Module ModCom
 
                 ' Only folders ("D") go into this tree, with image 0 normally and 1 when selected.
                 ' Entries appear only in the list view.
-                tn = tnc.Add(bml.Number.ToString, bml.Title, 0, 1)
+                tn = tnc.Add(bml.Number.ToString, bml.Title, ItemImage.ClosedFolder, ItemImage.OpenedFolder)
                 tn.Tag = NodeItemType.Folder
             End If
         Next
@@ -180,14 +180,14 @@ Partial Module ModCom
             End If
 
             If bml.Kind = "D" Then
-                tn1b = tns1a.Add(bml.Number.ToString, bml.Title, 0, 1)
+                tn1b = tns1a.Add(bml.Number.ToString, bml.Title, ItemImage.ClosedFolder, ItemImage.OpenedFolder)
                 tn1b.Tag = NodeItemType.Folder
 
-                tn2b = tns2a.Add(bml.Number.ToString, bml.Title, 0, 1)
+                tn2b = tns2a.Add(bml.Number.ToString, bml.Title, ItemImage.ClosedFolder, ItemImage.OpenedFolder)
                 tn2b.Tag = NodeItemType.Folder
 
             Else
-                tn2b = tns2a.Add(bml.Number.ToString, bml.Title, 2, 2)
+                tn2b = tns2a.Add(bml.Number.ToString, bml.Title, ItemImage.Site, ItemImage.Site)
                 tn2b.Tag = NodeItemType.File
             End If
         Next
@@ -293,14 +293,14 @@ Partial Module ModCom
             End If
 
             If bml.Kind = "D" Then
-                tn1b = tns1a.Add(bml.Number.ToString, bml.Title, 0, 1)
+                tn1b = tns1a.Add(bml.Number.ToString, bml.Title, ItemImage.ClosedFolder, ItemImage.OpenedFolder)
                 tn1b.Tag = NodeItemType.Folder
 
-                tn2b = tns2a.Add(bml.Number.ToString, bml.Title, 0, 1)
+                tn2b = tns2a.Add(bml.Number.ToString, bml.Title, ItemImage.ClosedFolder, ItemImage.OpenedFolder)
                 tn2b.Tag = NodeItemType.Folder
 
             Else
-                tn2b = tns2a.Add(bml.Number.ToString, bml.Title, 2, 2)
+                tn2b = tns2a.Add(bml.Number.ToString, bml.Title, ItemImage.Site, ItemImage.Site)
                 tn2b.Tag = NodeItemType.File
             End If
         Next
@@ -382,10 +382,10 @@ Partial Module ModCom
 
             If bml.Parent = selNumber Then
                 If bml.Kind = "D" Then
-                    lvi2 = New ListViewItem(bml.Title, 0)
+                    lvi2 = New ListViewItem(bml.Title, ItemImage.ClosedFolder)
                     lvi2.SubItems.Add("フォルダ")
                 Else
-                    lvi2 = New ListViewItem(bml.Title, 2)
+                    lvi2 = New ListViewItem(bml.Title, ItemImage.Site)
                     lvi2.SubItems.Add(bml.URL)
                 End If
 

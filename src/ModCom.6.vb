@@ -22,7 +22,7 @@ Partial Module ModCom
 
         Call ClsAPI.InitializeValue()
 
-        result = ClsAPI.DdeInitialize(ClsAPI.m_dwDDEInstance, 0, 3932176, 0)
+        result = ClsAPI.DdeInitialize(ClsAPI.m_dwDDEInstance, 0, ClsAPI.CBF_SKIP_ALLNOTIFICATIONS Or ClsAPI.APPCMD_CLIENTONLY, 0)
         If result <> 0 Then
             Exit Sub
         End If
@@ -41,7 +41,7 @@ Partial Module ModCom
         End If
         ClsAPI.m_hszParam = ClsAPI.DdeCreateStringHandle(ClsAPI.m_dwDDEInstance, "0xFFFFFFFF", 0)
         ' The request waits up to 10000 ms. A zero handle means no answer came back.
-        ClsAPI.hDDEData = ClsAPI.DdeClientTransaction(0, 0, ClsAPI.m_hConv, ClsAPI.m_hszParam, 1, 8368, 10000, IntPtr.Zero)
+        ClsAPI.hDDEData = ClsAPI.DdeClientTransaction(0, 0, ClsAPI.m_hConv, ClsAPI.m_hszParam, ClsAPI.CF_TEXT, ClsAPI.XTYP_REQUEST, 10000, IntPtr.Zero)
         ClsAPI.DdeFreeStringHandle(ClsAPI.m_dwDDEInstance, ClsAPI.m_hszParam)
         If ClsAPI.hDDEData = IntPtr.Zero Then
             ClsAPI.DdeDisconnect(ClsAPI.m_hConv)
@@ -170,7 +170,7 @@ Partial Module ModCom
 
         Call ClsAPI.InitializeValue()
 
-        result = ClsAPI.DdeInitialize(ClsAPI.m_dwDDEInstance, 0, 3932176, 0)
+        result = ClsAPI.DdeInitialize(ClsAPI.m_dwDDEInstance, 0, ClsAPI.CBF_SKIP_ALLNOTIFICATIONS Or ClsAPI.APPCMD_CLIENTONLY, 0)
         If result <> 0 Then
             Exit Sub
         End If
@@ -184,7 +184,7 @@ Partial Module ModCom
             Exit Sub
         End If
         ClsAPI.m_hszParam = ClsAPI.DdeCreateStringHandle(ClsAPI.m_dwDDEInstance, "0xFFFFFFFF", 0)
-        ClsAPI.hDDEData = ClsAPI.DdeClientTransaction(0, 0, ClsAPI.m_hConv, ClsAPI.m_hszParam, 1, 8368, 10000, IntPtr.Zero)
+        ClsAPI.hDDEData = ClsAPI.DdeClientTransaction(0, 0, ClsAPI.m_hConv, ClsAPI.m_hszParam, ClsAPI.CF_TEXT, ClsAPI.XTYP_REQUEST, 10000, IntPtr.Zero)
         ClsAPI.DdeFreeStringHandle(ClsAPI.m_dwDDEInstance, ClsAPI.m_hszParam)
         If ClsAPI.hDDEData = IntPtr.Zero Then
             ClsAPI.DdeDisconnect(ClsAPI.m_hConv)
@@ -205,7 +205,7 @@ Partial Module ModCom
 
         Call ClsAPI.InitializeValue()
 
-        result = ClsAPI.DdeInitialize(ClsAPI.m_dwDDEInstance, 0, 3932176, 0)
+        result = ClsAPI.DdeInitialize(ClsAPI.m_dwDDEInstance, 0, ClsAPI.CBF_SKIP_ALLNOTIFICATIONS Or ClsAPI.APPCMD_CLIENTONLY, 0)
         If result <> 0 Then
             Return False
         End If
@@ -220,7 +220,7 @@ Partial Module ModCom
         End If
         Dim strParam As String = String.Format("""{0}"",,0xFFFFFFFF,0x0,,,", url)
         ClsAPI.m_hszParam = ClsAPI.DdeCreateStringHandle(ClsAPI.m_dwDDEInstance, strParam, 0)
-        ClsAPI.hDDEData = ClsAPI.DdeClientTransaction(0, 0, ClsAPI.m_hConv, ClsAPI.m_hszParam, 1, 8368, 10000, IntPtr.Zero)
+        ClsAPI.hDDEData = ClsAPI.DdeClientTransaction(0, 0, ClsAPI.m_hConv, ClsAPI.m_hszParam, ClsAPI.CF_TEXT, ClsAPI.XTYP_REQUEST, 10000, IntPtr.Zero)
         ClsAPI.DdeFreeStringHandle(ClsAPI.m_dwDDEInstance, ClsAPI.m_hszParam)
         ClsAPI.DdeFreeDataHandle(ClsAPI.hDDEData)
         ClsAPI.DdeDisconnect(ClsAPI.m_hConv)

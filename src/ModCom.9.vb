@@ -284,15 +284,15 @@ Partial Module ModCom
     End Function
 
     ''' <summary>
-    ''' Removes queued keyboard messages (0x100–0x108) and mouse messages (0x200–0x20A). The final
-    ''' argument 1 is PM_REMOVE, and each loop ends when no such message is left.
+    ''' Removes queued keyboard messages and mouse messages, and each loop ends when no such
+    ''' message is left.
     ''' </summary>
     Public Sub PkMsg(ByVal hWnd As IntPtr)
         Dim uMsg As MSG = Nothing
         Do
-        Loop While PeekMessage(uMsg, hWnd, &H100, &H108, 1)
+        Loop While PeekMessage(uMsg, hWnd, WM_KEYFIRST, WM_KEYLAST, PM_REMOVE)
         Do
-        Loop While PeekMessage(uMsg, hWnd, &H200, &H20A, 1)
+        Loop While PeekMessage(uMsg, hWnd, WM_MOUSEFIRST, WM_MOUSELAST, PM_REMOVE)
     End Sub
 
 End Module

@@ -204,7 +204,7 @@ Module ModLuna
         Dim lengthItem As New StringBuilder
         lengthItem.Capacity = 10000
         ' &HD is WM_GETTEXT, and for an Edit child this reads its text, which is kept as the url.
-        ClsAPI.SendMessage(hWnd, &HD, 10000, lengthItem)
+        ClsAPI.SendMessage(hWnd, WM_GETTEXT, 10000, lengthItem)
 
         Dim ew As ClsAPI.EnumerateWnd
 

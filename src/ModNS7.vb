@@ -156,7 +156,7 @@ Module ModNS7
         'URL取得用
         Dim lengthItem As New StringBuilder
         lengthItem.Capacity = 10000
-        ClsAPI.SendMessage(hWnd, &HD, 10000, lengthItem)
+        ClsAPI.SendMessage(hWnd, WM_GETTEXT, 10000, lengthItem)
 
         Dim ew As ClsAPI.EnumerateWnd
 

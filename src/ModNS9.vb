@@ -155,7 +155,7 @@ Module ModNS9
         'URL取得用
         Dim lengthItem As New StringBuilder
         lengthItem.Capacity = 10000
-        ClsAPI.SendMessage(hWnd, &HD, 10000, lengthItem)
+        ClsAPI.SendMessage(hWnd, WM_GETTEXT, 10000, lengthItem)
 
         Dim ew As ClsAPI.EnumerateWnd
 

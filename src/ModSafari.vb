@@ -178,11 +178,11 @@ Module ModSafari
 
         '対象ウィンドウを最小化している場合、ウィンドウを戻す
         Dim kWnd As Integer = 0
-        ' A minimized window is restored with 9 (SW_RESTORE), and kWnd remembers this so the
-        ' window can be minimized again with 6 (SW_MINIMIZE) once reading is done.
+        ' A minimized window is restored with SW_RESTORE, and kWnd remembers this so the
+        ' window can be minimized again with SW_MINIMIZE once reading is done.
         If IsIconic(hWnd) = True Then
             'IsIconicは、ウインドウが最小化されているとTrueを返す
-            ShowWindowAsync(hWnd, 9)    '元に戻す
+            ShowWindowAsync(hWnd, SW_RESTORE)    '元に戻す
             kWnd = 1
         End If
 
@@ -292,7 +292,7 @@ Module ModSafari
         '最小化されていたら、最小化に戻す
         If kWnd = 1 Then
             ' A window that was restored above is put back into the minimized state.
-            ShowWindowAsync(hWnd, 6)    '最小化に戻す
+            ShowWindowAsync(hWnd, SW_MINIMIZE)    '最小化に戻す
         End If
 
 
@@ -610,7 +610,7 @@ Module ModSafari
         Dim lngColor As New System.Text.StringBuilder
         lngColor.Capacity = 10000
         ' The text read here is stored in the url field of the listed entry.
-        SendMessage(hWnd, 13, CType(10000, IntPtr), lngColor)    'WM_GETTEXT
+        SendMessage(hWnd, WM_GETTEXT, CType(10000, IntPtr), lngColor)
 
         ' The callback returns 1 for every window, which keeps EnumChildWindows going, so all
         ' controls of either class are collected.

@@ -310,7 +310,7 @@ EndOpenSleipnir:
         GetClassName(hWnd, windowClassName, 10000)
         myURLValue = New StringBuilder
         myURLValue.Capacity = 10000
-        SendMessage(hWnd, 13, CType(10000, IntPtr), myURLValue)
+        SendMessage(hWnd, WM_GETTEXT, CType(10000, IntPtr), myURLValue)
         If windowClassName.ToString = ChildClassNameSleipnir Then
             tmpEnWnd.hWnd = hWnd
             tmpEnWnd.title = windowTitle.ToString
@@ -411,7 +411,7 @@ EndOpenSleipnir:
         GetClassName(hWnd, windowClassName, 10000)
         myURLValue = New StringBuilder
         myURLValue.Capacity = 10000
-        SendMessage(hWnd, 13, CType(10000, IntPtr), myURLValue)
+        SendMessage(hWnd, WM_GETTEXT, CType(10000, IntPtr), myURLValue)
         If windowClassName.ToString = ChildClassNameSleipnir Then
             tmpEnWnd.hWnd = hWnd
             tmpEnWnd.title = windowTitle.ToString
@@ -550,7 +550,7 @@ EndOpenSleipnir:
 
         myURLValue = New StringBuilder
         myURLValue.Capacity = 10000
-        SendMessage(hWnd, 13, CType(10000, IntPtr), myURLValue)
+        SendMessage(hWnd, WM_GETTEXT, CType(10000, IntPtr), myURLValue)
         If windowClassName.ToString = ChildClassNameSL1 Then
             tmpEnWnd.hWnd = hWnd
             tmpEnWnd.title = windowTitle.ToString

@@ -617,12 +617,12 @@ Public Class frmSearch
                     ' other kind gets image index 2 and its URL.
                     If matchBML.Kind = "D" Then
                         ' フォルダの場合
-                        li = New ListViewItem(matchBML.Title, 0)
+                        li = New ListViewItem(matchBML.Title, ItemImage.ClosedFolder)
                         subitem = "フォルダ"
                         li.SubItems.Add(subitem)
                     Else
                         ' フォルダ以外の場合
-                        li = New ListViewItem(matchBML.Title, 2)
+                        li = New ListViewItem(matchBML.Title, ItemImage.Site)
                         '  URL欄
                         subitem = matchBML.URL
                         li.SubItems.Add(subitem)
