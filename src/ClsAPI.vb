@@ -21,7 +21,7 @@ Public Class ClsAPI
     ''' With pDst as Nothing this returns the number of bytes available, which can size the buffer
     ''' for a second call.
     ''' </summary>
-    Public Declare Function DdeGetData Lib "user32" (ByVal hData As IntPtr, ByVal pDst As Byte(), ByVal cbMas As UInteger, ByVal cbOff As UInteger) As UInteger
+    Public Declare Function DdeGetData Lib "user32" (ByVal hData As IntPtr, ByVal pDst As Byte(), ByVal cbMax As UInteger, ByVal cbOff As UInteger) As UInteger
     Public Const APPCMD_CLIENTONLY As Long = &H10
     Public Const CBF_SKIP_ALLNOTIFICATIONS As Integer = &H3C0000
     Public Const CF_TEXT As Integer = 1
@@ -99,7 +99,7 @@ Public Class ClsAPI
     Public Const SHGFI_SMALLICON As Integer = &H1
     Public Const SHGFI_OPENICON As Integer = &H2
     Public Const WM_GETTEXT = &HD
-    Public Const SW_SHOWNOMAL As Integer = 1
+    Public Const SW_SHOWNORMAL As Integer = 1
     ''' <summary>
     ''' With both filter bounds zero every message matches, and PM_NOREMOVE leaves the message in
     ''' the queue.
@@ -125,7 +125,7 @@ Public Class ClsAPI
     Public Const WM_MOUSELAST As Integer = &H20A
 
     Public Declare Function AccessibleObjectFromWindow Lib "oleacc" (ByVal hWnd As IntPtr, ByVal dwId As Integer, ByRef riid As Guid, <MarshalAs(UnmanagedType.IUnknown)> ByRef ppvObject As [Object]) As Integer
-    Public Shared IID_IAcce As Guid = GetType(Accessibility.IAccessible).GUID
+    Public Shared IID_IAccessible As Guid = GetType(Accessibility.IAccessible).GUID
     ''' <summary>
     ''' rgvarChildren must hold at least cChildren slots, and pcObtained receives the count actually
     ''' filled.

@@ -369,7 +369,7 @@ Module ModSafari
         Dim obj As New Object()
 
         ' Object ID 0 is OBJID_WINDOW, the accessible object of the window itself.
-        Dim ret1 As Integer = AccessibleObjectFromWindow(chWnd, 0, ClsAPI.IID_IAcce, obj)
+        Dim ret1 As Integer = AccessibleObjectFromWindow(chWnd, 0, ClsAPI.IID_IAccessible, obj)
         Console.WriteLine("ret1 = " & ret1)
         acce = obj
 
