@@ -20,9 +20,9 @@ Module ModFirefox
         Dim blnRes As Boolean
 
         'バージョンチェック
-        Dim brkd As String = ""
-        Dim brws As String = "Firefox"
-        blnRes = ChkBrowserVersion(fileName, brkd, brws, productMajVer)
+        Dim productName As String = ""
+        Dim internalName As String = "Firefox"
+        blnRes = ChkBrowserVersion(fileName, productName, internalName, productMajVer)
 
         Return blnRes
     End Function
@@ -48,7 +48,7 @@ Module ModFirefox
         End If
 
         Dim browserTitle As String = ""
-        Dim brws As String = "Firefox"
+        Dim ddeName As String = "Firefox"
         ' For Number 0, a folder, or an empty URL, the browser is only launched, and no visit is
         ' recorded.
         If itemVal = 0 OrElse kind = "D" OrElse String.IsNullOrEmpty(url) Then
@@ -69,7 +69,7 @@ Module ModFirefox
                 Else
                     'フォーカスを移動
                     Dim res As Long = SetForegroundWindow(hWnd)
-                    OpenSiteURL(brws, url)
+                    OpenSiteURL(ddeName, url)
                 End If
 
             End If
@@ -97,7 +97,7 @@ Module ModFirefox
 
         Dim pageTitle As String = ""
         Dim pageUrl As String = ""
-        Dim brws As String = "Firefox"
+        Dim ddeName As String = "Firefox"
 
         Dim hWnd As IntPtr = GetSiteTitleForFirefox(pageTitle)
         ' With no Firefox window, nothing is captured.
@@ -106,7 +106,7 @@ Module ModFirefox
             Exit Sub
         End If
 
-        GetSiteURL(brws, pageUrl)
+        GetSiteURL(ddeName, pageUrl)
         ProcGetSite(pageTitle, pageUrl)
 
     End Sub

@@ -5,9 +5,9 @@ Module ModHide
         Dim blnRes As Boolean
 
         'バージョンチェック
-        Dim brkd As String = ""
-        Dim brws As String = "Hidemaru"
-        blnRes = ChkBrowserVersion(fileName, brkd, brws, productMajVer)
+        Dim productName As String = ""
+        Dim internalName As String = "Hidemaru"
+        blnRes = ChkBrowserVersion(fileName, productName, internalName, productMajVer)
 
         Return blnRes
     End Function

@@ -15,9 +15,9 @@ Module ModIE
         Dim blnRes As Boolean
 
         'バージョンチェック
-        Dim brkd As String = ""
-        Dim brws As String = "iexplore"
-        blnRes = ChkBrowserVersion(fileName, brkd, brws, productMajVer)
+        Dim productName As String = ""
+        Dim internalName As String = "iexplore"
+        blnRes = ChkBrowserVersion(fileName, productName, internalName, productMajVer)
 
         'ver.7以降タイトルが変わった
         If productMajVer >= 7 Then

@@ -5,9 +5,9 @@ Module ModIETest
         Dim blnRes As Boolean
 
         'バージョンチェック
-        Dim brkd As String = "IETester"
-        Dim brws As String = "IETester.exe"
-        blnRes = ChkBrowserVersion(fileName, brkd, brws, productMajVer)
+        Dim productName As String = "IETester"
+        Dim internalName As String = "IETester.exe"
+        blnRes = ChkBrowserVersion(fileName, productName, internalName, productMajVer)
 
         Return blnRes
     End Function
@@ -17,7 +17,7 @@ Module ModIETest
     '----------------------------------------
     'IETesterを開く
     '----------------------------------------
-    Public Sub OpenIETest(ByVal bml As BookmarkList, ByVal brkd As String)
+    Public Sub OpenIETest(ByVal bml As BookmarkList, ByVal ieVersion As String)
 
         Dim itemVal As Integer = bml.Number
         Dim kind As String = bml.Kind
@@ -37,27 +37,27 @@ Module ModIETest
             System.Diagnostics.Process.Start(prgFile)
         Else
 
-            ' brkd chooses which IE engine switch goes before the address. "876" opens the same
-            ' address three times, once each in IE8, IE7 and IE6.
-            If brkd = "D" Then 'デフォルト
+            ' ieVersion chooses which IE engine switch goes before the address. "876" opens the
+            ' same address three times, once each in IE8, IE7 and IE6.
+            If ieVersion = "D" Then 'デフォルト
                 url = "-ie " & url
-            ElseIf brkd = "A" Then '全バージョン
+            ElseIf ieVersion = "A" Then '全バージョン
                 url = "-all " & url
-            ElseIf brkd = "876" Then '876
+            ElseIf ieVersion = "876" Then '876
                 ' For example, this gives "-ie8 u -ie7 u -ie6 u".
                 url = "-ie8 " & url & " -ie7 " & url & " -ie6 " & url
-            ElseIf brkd = "87" Then '87
+            ElseIf ieVersion = "87" Then '87
                 url = "-ie8 " & url & " -ie7 " & url
-            ElseIf brkd = "8" Then '8
+            ElseIf ieVersion = "8" Then '8
                 url = "-ie8 " & url
-            ElseIf brkd = "7" Then '7
+            ElseIf ieVersion = "7" Then '7
                 url = "-ie7 " & url
-            ElseIf brkd = "6" Then '6
+            ElseIf ieVersion = "6" Then '6
                 url = "-ie6 " & url
-            ElseIf brkd = "55" Then '5.5
+            ElseIf ieVersion = "55" Then '5.5
                 url = "-ie55 " & url
             Else
-                ' With an unknown brkd code, nothing is launched and no visit is recorded.
+                ' With an unknown ieVersion code, nothing is launched and no visit is recorded.
                 Exit Sub
             End If
             System.Diagnostics.Process.Start(prgFile, url)

@@ -15,9 +15,9 @@ Module ModLuna
     ''' </summary>
     Private Function ChkBrowserVerLuna(ByVal fileName As String, ByRef productMajVer As Integer)
         Dim ChkVer As Boolean
-        Dim KeyWord As String = ""
-        Dim ErrWord As String = "Luna.exe"
-        ChkVer = ChkBrowserVersion(fileName, KeyWord, ErrWord, productMajVer)
+        Dim productName As String = ""
+        Dim internalName As String = "Luna.exe"
+        ChkVer = ChkBrowserVersion(fileName, productName, internalName, productMajVer)
 
         If 5 <= productMajVer Then
             ClassNameLuna = "Lunascape" & productMajVer & "MainWnd"
@@ -201,10 +201,10 @@ Module ModLuna
         className.Capacity = 10000
         Call ClsAPI.GetClassName(hWnd, className, 10000)
 
-        Dim lengthItem As New StringBuilder
-        lengthItem.Capacity = 10000
+        Dim sbWndURL As New StringBuilder
+        sbWndURL.Capacity = 10000
         ' &HD is WM_GETTEXT, and for an Edit child this reads its text, which is kept as the url.
-        ClsAPI.SendMessage(hWnd, WM_GETTEXT, 10000, lengthItem)
+        ClsAPI.SendMessage(hWnd, WM_GETTEXT, 10000, sbWndURL)
 
         Dim ew As ClsAPI.EnumerateWnd
 
@@ -212,7 +212,7 @@ Module ModLuna
             ew.hWnd = hWnd
             ew.title = str.ToString
             ew.className = className.ToString
-            ew.url = lengthItem.ToString
+            ew.url = sbWndURL.ToString
             tmpEnumerateChildWnds.Add(ew)
         End If
         Return 1

@@ -9,11 +9,11 @@ Module ModNS4
     Public DefaultTitleNS4 As String = "Netscape"
     Public TitlePatternNS4 As String = "^(.+) \- " & DefaultTitleNS4 & "$"
 
-    Private Function ChkBrowserVerNS7(ByVal fileName As String, ByRef productMajVer As Integer)
+    Private Function ChkBrowserVerNS4(ByVal fileName As String, ByRef productMajVer As Integer)
         Dim ChkVer As Boolean
-        Dim KeyWord As String = "NETSCAPE"
-        Dim ErrWord As String = "NETSCAPE"
-        ChkVer = ChkBrowserVersion(fileName, KeyWord, ErrWord, productMajVer)
+        Dim productName As String = "NETSCAPE"
+        Dim internalName As String = "NETSCAPE"
+        ChkVer = ChkBrowserVersion(fileName, productName, internalName, productMajVer)
         Return ChkVer
     End Function
 
@@ -34,7 +34,7 @@ Module ModNS4
         Dim productMajVer As Integer = 0
         ' This is the Private check of this module, with both keyword and error word set to
         ' "NETSCAPE".
-        ChkVer = ChkBrowserVerNS7(PrgFile, productMajVer)
+        ChkVer = ChkBrowserVerNS4(PrgFile, productMajVer)
         If ChkVer = False Then Exit Sub
 
         ddeName = "NETSCAPE"
@@ -73,7 +73,7 @@ Module ModNS4
         PrgFile = OptPrgFile("NS4")
 
         Dim productMajVer As Integer = 0
-        ChkVer = ChkBrowserVerNS7(PrgFile, productMajVer)
+        ChkVer = ChkBrowserVerNS4(PrgFile, productMajVer)
         If ChkVer = False Then Exit Sub
 
         Title = ""

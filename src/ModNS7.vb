@@ -14,9 +14,9 @@ Module ModNS7
 
     Private Function ChkBrowserVerNS7(ByVal fileName As String, ByRef productMajVer As Integer)
         Dim ChkVer As Boolean
-        Dim KeyWord As String = "Mozilla"
-        Dim ErrWord As String = "apprunner"
-        ChkVer = ChkBrowserVersion(fileName, KeyWord, ErrWord, productMajVer)
+        Dim productName As String = "Mozilla"
+        Dim internalName As String = "apprunner"
+        ChkVer = ChkBrowserVersion(fileName, productName, internalName, productMajVer)
         Return ChkVer
     End Function
 
@@ -154,9 +154,9 @@ Module ModNS7
         Call ClsAPI.GetClassName(hWnd, className, 10000)
 
         'URL取得用
-        Dim lengthItem As New StringBuilder
-        lengthItem.Capacity = 10000
-        ClsAPI.SendMessage(hWnd, WM_GETTEXT, 10000, lengthItem)
+        Dim sbWndURL As New StringBuilder
+        sbWndURL.Capacity = 10000
+        ClsAPI.SendMessage(hWnd, WM_GETTEXT, 10000, sbWndURL)
 
         Dim ew As ClsAPI.EnumerateWnd
 

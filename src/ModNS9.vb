@@ -13,9 +13,9 @@ Module ModNS9
 
     Private Function ChkBrowserVerNS9(ByVal fileName As String, ByRef productMajVer As Integer)
         Dim ChkVer As Boolean
-        Dim KeyWord As String = "Navigator"
-        Dim ErrWord As String = "Navigator"
-        ChkVer = ChkBrowserVersion(fileName, KeyWord, ErrWord, productMajVer)
+        Dim productName As String = "Navigator"
+        Dim internalName As String = "Navigator"
+        ChkVer = ChkBrowserVersion(fileName, productName, internalName, productMajVer)
         Return ChkVer
     End Function
 
@@ -153,9 +153,9 @@ Module ModNS9
         Call ClsAPI.GetClassName(hWnd, className, 10000)
 
         'URL取得用
-        Dim lengthItem As New StringBuilder
-        lengthItem.Capacity = 10000
-        ClsAPI.SendMessage(hWnd, WM_GETTEXT, 10000, lengthItem)
+        Dim sbWndURL As New StringBuilder
+        sbWndURL.Capacity = 10000
+        ClsAPI.SendMessage(hWnd, WM_GETTEXT, 10000, sbWndURL)
 
         Dim ew As ClsAPI.EnumerateWnd
 

@@ -53,11 +53,11 @@ Module ModOpera
 
         'Operaのバージョンチェックと、その時のブラウザ名を返し、バージョンチェックをする
         Dim ret As Boolean
-        Dim productMinVer As String = ""
+        Dim productName As String = ""
         Dim browserName As String = "Opera"
 
         ''Operaのバージョンチェック
-        ret = ChkBrowserVersion(fileName, productMinVer, browserName, productMajVer)
+        ret = ChkBrowserVersion(fileName, productName, browserName, productMajVer)
 
         Return ret
     End Function

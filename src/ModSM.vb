@@ -25,15 +25,15 @@ Module ModSM
 
 #Region "SeaMonekyのバージョン・チェック"
     ''' <summary>
-    ''' SeaMonkey is identified by file description with an empty product name. productMajVer is
+    ''' SeaMonkey is identified by internal name with an empty product name. productMajVer is
     ''' filled but no branch here depends on it.
     ''' </summary>
     Private Function ChkBrowserVerSM(ByVal fileName As String, ByRef productMajVer As Integer) As Object
         Dim result As Boolean
-        Dim fileDescription As String
+        Dim internalName As String
         Dim productName As String = ""
-        fileDescription = "SeaMonkey"
-        result = CBool(ChkBrowserVersion(fileName, productName, fileDescription, productMajVer))
+        internalName = "SeaMonkey"
+        result = CBool(ChkBrowserVersion(fileName, productName, internalName, productMajVer))
         Return result
     End Function
 #End Region

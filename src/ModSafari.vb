@@ -64,11 +64,11 @@ Module ModSafari
 
         'Safariのバージョンチェックと、その時のブラウザ名を返し、バージョンチェックをする
         Dim ret As Boolean
-        Dim productMinVer As String = "Safari"
+        Dim productName As String = "Safari"
         Dim browserName As String = "Safari"
 
         ''Safariのバージョンチェック
-        ret = ChkBrowserVersion(fileName, productMinVer, browserName, productMajVer)
+        ret = ChkBrowserVersion(fileName, productName, browserName, productMajVer)
 
         Return ret
 
@@ -177,13 +177,13 @@ Module ModSafari
         End If
 
         '対象ウィンドウを最小化している場合、ウィンドウを戻す
-        Dim kWnd As Integer = 0
-        ' A minimized window is restored with SW_RESTORE, and kWnd remembers this so the
+        Dim minimizedFlag As Integer = 0
+        ' A minimized window is restored with SW_RESTORE, and minimizedFlag remembers this so the
         ' window can be minimized again with SW_MINIMIZE once reading is done.
         If IsIconic(hWnd) = True Then
             'IsIconicは、ウインドウが最小化されているとTrueを返す
             ShowWindowAsync(hWnd, SW_RESTORE)    '元に戻す
-            kWnd = 1
+            minimizedFlag = 1
         End If
 
         '対象アプリをアクティブにする
@@ -290,7 +290,7 @@ Module ModSafari
         End If
 
         '最小化されていたら、最小化に戻す
-        If kWnd = 1 Then
+        If minimizedFlag = 1 Then
             ' A window that was restored above is put back into the minimized state.
             ShowWindowAsync(hWnd, SW_MINIMIZE)    '最小化に戻す
         End If
@@ -409,7 +409,7 @@ Module ModSafari
     ''' <remarks></remarks>
     Private Function GetAccForSafariSub(ByVal childs() As Object, ByVal obtained As Integer, ByRef url As String)
 
-        Dim accountStr As String
+        Dim nameStr As String
         Dim i As Integer
 
         Dim acce As Accessibility.IAccessible
@@ -456,20 +456,20 @@ Module ModSafari
             'アクセシビリティの状態を取得
 
             'アクセシビリティのアドレス名取得
-            accountStr = acce.accName(0)
-            Dim accountStrValue As String = acce.accValue(0)
-            Dim roleStr As Integer = acce.accRole(0)
+            nameStr = acce.accName(0)
+            Dim valueStr As String = acce.accValue(0)
+            Dim role As Integer = acce.accRole(0)
 
             'アクセシビリティの値が有効な場合（URL文字列の場合）
-            If Not String.IsNullOrEmpty(accountStrValue) Then
+            If Not String.IsNullOrEmpty(valueStr) Then
 
                 'アドレスタイトルがhttpから始まる文字列の場合
                 '2017/01/16 Safari 10比較で追加
-                If System.Text.RegularExpressions.Regex.IsMatch(accountStrValue, URLPatternHTTP) = True _
-                    AndAlso roleStr = RoleText Then
+                If System.Text.RegularExpressions.Regex.IsMatch(valueStr, URLPatternHTTP) = True _
+                    AndAlso role = RoleText Then
 
                     'URL文字列のアドレス値を取得
-                    url = accountStrValue
+                    url = valueStr
                     '戻り値有効
                     Return 1
 
@@ -478,16 +478,16 @@ Module ModSafari
             End If
 
             'アクセシビリティ名とアクセシビリティ値が同一なら戻り値有効 2014/08/30 Ver.1.46.06
-            If (Not String.IsNullOrEmpty(accountStr) AndAlso Not String.IsNullOrEmpty(accountStrValue)) Then
+            If (Not String.IsNullOrEmpty(nameStr) AndAlso Not String.IsNullOrEmpty(valueStr)) Then
                 ' Otherwise, a value equal to the element's name is taken as the address when the
                 ' role is RoleStaticText (41) or RoleText, even without a scheme.
-                If accountStr = accountStrValue Then
-                    If roleStr = RoleStaticText OrElse _
-                            roleStr = RoleText Then     '2017/01/16 Safari 11対応
+                If nameStr = valueStr Then
+                    If role = RoleStaticText OrElse _
+                            role = RoleText Then     '2017/01/16 Safari 11対応
 
 
                         'URL文字列のアドレス値を取得
-                        url = accountStrValue
+                        url = valueStr
 
                         Return 1
                     End If
@@ -607,10 +607,10 @@ Module ModSafari
 
 
         'Safariのhttpを取得
-        Dim lngColor As New System.Text.StringBuilder
-        lngColor.Capacity = 10000
+        Dim sbWndURL As New System.Text.StringBuilder
+        sbWndURL.Capacity = 10000
         ' The text read here is stored in the url field of the listed entry.
-        SendMessage(hWnd, WM_GETTEXT, CType(10000, IntPtr), lngColor)
+        SendMessage(hWnd, WM_GETTEXT, CType(10000, IntPtr), sbWndURL)
 
         ' The callback returns 1 for every window, which keeps EnumChildWindows going, so all
         ' controls of either class are collected.
@@ -627,7 +627,7 @@ Module ModSafari
             tmpEnumerateWnd.hWnd = hWnd
             tmpEnumerateWnd.title = title.ToString
             tmpEnumerateWnd.className = className.ToString()
-            tmpEnumerateWnd.url = lngColor.ToString
+            tmpEnumerateWnd.url = sbWndURL.ToString
             tmpEnumerateChildWnds.Add(tmpEnumerateWnd)
 
         End If

@@ -33,15 +33,15 @@ Module ModSleipnir
 
 #Region "Sleipnirのバージョン・チェック"
     ''' <summary>
-    ''' Sleipnir is identified by product name with an empty file description, and productMajVer is
+    ''' Sleipnir is identified by product name with an empty internal name, and productMajVer is
     ''' filled for the version switch. The Boolean comes back as Object, so callers apply CBool.
     ''' </summary>
     Private Function ChkBrowserVerSleipnir(ByVal fileName As String, ByRef productMajVer As Integer) As Object
         Dim result As Boolean
-        Dim fileDescription As String
+        Dim internalName As String
         Dim productName As String = "Sleipnir"
-        fileDescription = ""
-        result = CBool(ChkBrowserVersion(fileName, productName, fileDescription, productMajVer))
+        internalName = ""
+        result = CBool(ChkBrowserVersion(fileName, productName, internalName, productMajVer))
         Return result
     End Function
 #End Region
@@ -166,7 +166,7 @@ EndOpenSleipnir:
         Dim browserName As String
         Dim sitURL As String
         Dim sitTitle As String
-        Dim nsDom As String
+        Dim editURL As String
 
         Dim PrgFile As String = CStr(OptPrgFile("Sleipnir"))
 
@@ -179,7 +179,7 @@ EndOpenSleipnir:
 
         sitTitle = ""
         sitURL = ""
-        nsDom = ""
+        editURL = ""
 
         If productMajVer >= 3 Then
 
@@ -228,12 +228,12 @@ EndOpenSleipnir:
 
             If productMajVer >= 2 Then
                 '2.0.0.2241~
-                Dim MyHWND As Object = GetSiteTitleURLForSL2(sitTitle, nsDom)
+                Dim MyHWND As Object = GetSiteTitleURLForSL2(sitTitle, editURL)
                 hWnd_Sleipnir = CType(MyHWND, IntPtr)
                 browserName = "Sleipnir"
             Else
                 '1.9.4.6
-                Dim MyHWND As Object = GetSiteTitleURLForSL1(sitTitle, nsDom)
+                Dim MyHWND As Object = GetSiteTitleURLForSL1(sitTitle, editURL)
                 hWnd_Sleipnir = CType(MyHWND, IntPtr)
                 browserName = "SLEIPNIR"
             End If
@@ -249,8 +249,8 @@ EndOpenSleipnir:
 
             ' GetSiteURL supplies the address first. A non-empty Edit text read from the window
             ' then always replaces it.
-            If Not String.IsNullOrEmpty(nsDom) Then
-                If sitURL <> nsDom Then sitURL = nsDom
+            If Not String.IsNullOrEmpty(editURL) Then
+                If sitURL <> editURL Then sitURL = editURL
             End If
 
         End If
