@@ -14,64 +14,64 @@ Public Class LVItemMarker
                                ByVal item As ListViewItem)
         ' 移動先となるアイテムのBound情報を取得
         Dim itemRect As Drawing.Rectangle = ToForm(lv, item.Bounds)
-        Dim PictureBoxRight As PictureBox = Form1.PictureBox5     ' 上部オブジェクト
-        Dim PictureBoxLeft As PictureBox = Form1.PictureBox6      ' 下部オブジェクト
-        Dim PictureBoxTop As PictureBox = Form1.PictureBox7       ' 左肩オブジェクト
-        Dim PictureBoxBottom As PictureBox = Form1.PictureBox8    ' 右肩オブジェクト
+        Dim PictureBoxUpper As PictureBox = Form1.PictureBox5        ' 上部オブジェクト
+        Dim PictureBoxLower As PictureBox = Form1.PictureBox6        ' 下部オブジェクト
+        Dim PictureBoxLeftSide As PictureBox = Form1.PictureBox7     ' 左肩オブジェクト
+        Dim PictureBoxRightSide As PictureBox = Form1.PictureBox8    ' 右肩オブジェクト
 
         ' アイテムの上部に移動先を示すマーカを出す
-        With PictureBoxRight
+        With PictureBoxUpper
             .BackColor = Drawing.Color.LimeGreen
             .SetBounds(itemRect.Left, itemRect.Top, lv.ClientSize.Width - item.Bounds.Left, 1)
             .Visible = True
         End With
-        PictureBoxLeft.Visible = False
-        PictureBoxTop.Visible = False
-        PictureBoxBottom.Visible = False
+        PictureBoxLower.Visible = False
+        PictureBoxLeftSide.Visible = False
+        PictureBoxRightSide.Visible = False
     End Sub
 
     Public Sub DrawLowerMarker(ByVal lv As ListView, _
                                ByVal item As ListViewItem)
         Dim itemRect As Drawing.Rectangle = ToForm(lv, item.Bounds)
-        Dim PictureBoxRight As PictureBox = Form1.PictureBox5     ' 上部オブジェクト
-        Dim PictureBoxLeft As PictureBox = Form1.PictureBox6      ' 下部オブジェクト
-        Dim PictureBoxTop As PictureBox = Form1.PictureBox7       ' 左肩オブジェクト
-        Dim PictureBoxBottom As PictureBox = Form1.PictureBox8    ' 右肩オブジェクト
+        Dim PictureBoxUpper As PictureBox = Form1.PictureBox5        ' 上部オブジェクト
+        Dim PictureBoxLower As PictureBox = Form1.PictureBox6        ' 下部オブジェクト
+        Dim PictureBoxLeftSide As PictureBox = Form1.PictureBox7     ' 左肩オブジェクト
+        Dim PictureBoxRightSide As PictureBox = Form1.PictureBox8    ' 右肩オブジェクト
 
         ' アイテムの下部に移動先を示すマーカを出す
-        With PictureBoxRight
+        With PictureBoxUpper
             .BackColor = Drawing.Color.LimeGreen
             .SetBounds(itemRect.Left, itemRect.Bottom, lv.ClientSize.Width - item.Bounds.Left, 1)
             .Visible = True
         End With
-        PictureBoxLeft.Visible = False
-        PictureBoxTop.Visible = False
-        PictureBoxBottom.Visible = False
+        PictureBoxLower.Visible = False
+        PictureBoxLeftSide.Visible = False
+        PictureBoxRightSide.Visible = False
     End Sub
 
     Public Sub DrawSelfMarker(ByVal lv As ListView, _
                               ByVal item As ListViewItem)
         ' 自身（フォルダ）へのドロップ
         Dim itemRect As Drawing.Rectangle = ToForm(lv, item.Bounds)
-        Dim PictureBoxRight As PictureBox = Form1.PictureBox5     ' 上部オブジェクト
-        Dim PictureBoxLeft As PictureBox = Form1.PictureBox6      ' 下部オブジェクト
-        Dim PictureBoxTop As PictureBox = Form1.PictureBox7       ' 左肩オブジェクト
-        Dim PictureBoxBottom As PictureBox = Form1.PictureBox8    ' 右肩オブジェクト
+        Dim PictureBoxUpper As PictureBox = Form1.PictureBox5        ' 上部オブジェクト
+        Dim PictureBoxLower As PictureBox = Form1.PictureBox6        ' 下部オブジェクト
+        Dim PictureBoxLeftSide As PictureBox = Form1.PictureBox7     ' 左肩オブジェクト
+        Dim PictureBoxRightSide As PictureBox = Form1.PictureBox8    ' 右肩オブジェクト
 
-        PictureBoxRight.BackColor = Drawing.Color.Turquoise
-        PictureBoxRight.SetBounds(itemRect.Left, itemRect.Top, itemRect.Width, 1)
-        PictureBoxLeft.BackColor = Drawing.Color.Turquoise
-        PictureBoxLeft.SetBounds(itemRect.Left, itemRect.Bottom - 1, itemRect.Width, 1)
-        PictureBoxTop.BackColor = Drawing.Color.LightSeaGreen
-        PictureBoxTop.SetBounds(itemRect.Left, itemRect.Top, 3, itemRect.Height)
-        PictureBoxBottom.BackColor = Drawing.Color.LightSeaGreen
-        PictureBoxBottom.SetBounds(itemRect.Right - 5, itemRect.Top, 5, itemRect.Height)
+        PictureBoxUpper.BackColor = Drawing.Color.Turquoise
+        PictureBoxUpper.SetBounds(itemRect.Left, itemRect.Top, itemRect.Width, 1)
+        PictureBoxLower.BackColor = Drawing.Color.Turquoise
+        PictureBoxLower.SetBounds(itemRect.Left, itemRect.Bottom - 1, itemRect.Width, 1)
+        PictureBoxLeftSide.BackColor = Drawing.Color.LightSeaGreen
+        PictureBoxLeftSide.SetBounds(itemRect.Left, itemRect.Top, 3, itemRect.Height)
+        PictureBoxRightSide.BackColor = Drawing.Color.LightSeaGreen
+        PictureBoxRightSide.SetBounds(itemRect.Right - 5, itemRect.Top, 5, itemRect.Height)
 
         ' 四辺に囲われたマーカーを表示する
-        PictureBoxRight.Visible = True
-        PictureBoxLeft.Visible = True
-        PictureBoxTop.Visible = True
-        PictureBoxBottom.Visible = True
+        PictureBoxUpper.Visible = True
+        PictureBoxLower.Visible = True
+        PictureBoxLeftSide.Visible = True
+        PictureBoxRightSide.Visible = True
     End Sub
 
     Public Sub ClearMarker(ByVal lv As ListView)
