@@ -8,9 +8,9 @@ Partial Module ModCom
     Public Sub SetTopNodeNum(ByVal srcItemNum As Integer)
         ' If the top visible node is the item being removed, the next visible node is kept as the
         ' new top, or else the previous one.
-        Dim selNodeNum As Integer = CInt(Form1.TreeView1.TopNode.Name)
+        Dim curTopNodeNum As Integer = CInt(Form1.TreeView1.TopNode.Name)
 
-        If selNodeNum = srcItemNum Then
+        If curTopNodeNum = srcItemNum Then
             Dim nextNodeNum As Integer = If(Form1.TreeView1.TopNode.NextVisibleNode Is Nothing, Nothing, CInt(Form1.TreeView1.TopNode.NextVisibleNode.Name))
             Dim prevNodeNum As Integer = If(Form1.TreeView1.TopNode.PrevVisibleNode Is Nothing, Nothing, CInt(Form1.TreeView1.TopNode.PrevVisibleNode.Name))
 
@@ -24,7 +24,7 @@ Partial Module ModCom
                 TopNodeNum = Nothing
             End If
         Else
-            TopNodeNum = selNodeNum
+            TopNodeNum = curTopNodeNum
         End If
     End Sub
 
@@ -35,16 +35,6 @@ Partial Module ModCom
         Dim tnc As TreeNodeCollection
         Dim i As Integer
         Dim tns() As TreeNode
-        Dim tn1 As Double = 0.0
-        Dim tn2 As Double = 0.0
-        Dim tn3 As Double = 0.0
-        Dim tn4 As Double = 0.0
-        Dim tn5 As Double = 0.0
-        Dim tn6 As Double = 0.0
-        Dim tn7 As Double = 0.0
-        Dim tn8 As Double = 0.0
-        Dim tn9 As Double = 0.0
-        Dim tn10 As Double = 0.0
         Dim topNodeFlag As Integer = 0
 
         ' Existing nodes are counted before the tree is cleared. The scroll position is restored
@@ -54,8 +44,6 @@ Partial Module ModCom
         If elCount > 0 Then
             topNodeFlag = 1
         End If
-
-        tn1 = DateTime.Now.Subtract(CDate("1970/01/01 00:00:00")).TotalSeconds
 
         Form1.TreeView1.BeginUpdate()
 
@@ -86,8 +74,6 @@ Partial Module ModCom
                 tn.Tag = NodeItemType.Folder
             End If
         Next
-
-        tn4 = DateTime.Now.Subtract(CDate("1970/01/01 00:00:00")).TotalSeconds
 
         For i = 0 To ExpandNums.Count - 1
             bml = CType(BMLs.Item(ExpandNums.Item(i)), BookmarkList)
@@ -130,8 +116,6 @@ Partial Module ModCom
             ' If selNodeNum is not a folder in the tree, the root is selected instead.
             Form1.TreeView1.SelectedNode = Form1.TreeView1.Nodes.Item(0)
         End If
-
-        tn9 = DateTime.Now.Subtract(CDate("1970/01/01 00:00:00")).TotalSeconds
     End Sub
 
     Public Sub OLD_ShowTreeViewSelNode(ByVal selNodeNum As Integer)
@@ -448,9 +432,9 @@ Partial Module ModCom
         Dim sr As IO.StreamReader = Nothing
         Dim bml As BookmarkList
         Dim elCount As Integer = 0
-        Dim pureCnt As Integer
+        Dim colNum As Integer
         Dim line As String
-        Dim settings As String()
+        Dim fields As String()
         Dim cols As String()
         Dim comment As String
         Dim retVal As Boolean = True
@@ -472,19 +456,19 @@ Partial Module ModCom
                     ' default to "0" for the numeric ones (0, 2, 6 to 9) and to "" for the text
                     ' ones, so CInt below still succeeds on short lines. Columns past the tenth
                     ' are ignored.
-                    ReDim settings(9)
+                    ReDim fields(9)
                     cols = line.Split(vbTab)
 
-                    For pureCnt = 0 To UBound(settings)
-                        If pureCnt > cols.Length - 1 Then
-                            Select Case pureCnt
+                    For colNum = 0 To UBound(fields)
+                        If colNum > cols.Length - 1 Then
+                            Select Case colNum
                                 Case 0, 2, 6 To 9
-                                    settings(pureCnt) = 0
+                                    fields(colNum) = 0
                                 Case Else
-                                    settings(pureCnt) = ""
+                                    fields(colNum) = ""
                             End Select
                         Else
-                            settings(pureCnt) = cols(pureCnt)
+                            fields(colNum) = cols(colNum)
                         End If
                     Next
 
@@ -492,10 +476,10 @@ Partial Module ModCom
                     ' InvalidCastException fails the whole read. Its column 4 holds the open and
                     ' expanded state, not a URL.
                     If elCount = 0 Then
-                        bml.Number = CInt(settings(0))
-                        bml.Kind = settings(1)
-                        bml.Parent = CInt(settings(2))
-                        bml.Title = settings(3)
+                        bml.Number = CInt(fields(0))
+                        bml.Kind = fields(1)
+                        bml.Parent = CInt(fields(2))
+                        bml.Title = fields(3)
 
                         If bml.Number <> 0 Then
                             Throw (New InvalidCastException)
@@ -506,8 +490,8 @@ Partial Module ModCom
                         ' "12#" lists none.
                         ' OpenNodeNum is written to the module field at once, even if a later line
                         ' makes the read fail.
-                        If Not String.IsNullOrEmpty(settings(4)) Then
-                            Dim noString() As String = settings(4).Split(CChar(","))
+                        If Not String.IsNullOrEmpty(fields(4)) Then
+                            Dim noString() As String = fields(4).Split(CChar(","))
                             If Not String.IsNullOrEmpty(noString(0)) Then
                                 Dim hantei() As String = noString(0).Split(CChar("#"))
                                 If Not String.IsNullOrEmpty(hantei(0)) Then
@@ -528,26 +512,26 @@ Partial Module ModCom
 
                         bml.URL = ""
 
-                        comment = settings(5)
+                        comment = fields(5)
                         ' A NUL in a stored comment stands for a line break. ReadLine splits on
                         ' real line breaks, so one record must stay on one line.
                         comment = Regex.Replace(comment, vbNullChar, vbCrLf)
                         bml.Comment = comment
                     Else
-                        bml.Number = CInt(settings(0))
-                        bml.Kind = settings(1)
-                        bml.Parent = CInt(settings(2))
-                        bml.Title = settings(3)
-                        bml.URL = settings(4)
+                        bml.Number = CInt(fields(0))
+                        bml.Kind = fields(1)
+                        bml.Parent = CInt(fields(2))
+                        bml.Title = fields(3)
+                        bml.URL = fields(4)
 
-                        comment = settings(5)
+                        comment = fields(5)
                         comment = Regex.Replace(comment, vbNullChar, vbCrLf)
                         bml.Comment = comment
 
-                        bml.RegistTime = CInt(settings(6))
-                        bml.ModifyTime = CInt(settings(7))
-                        bml.VisitTime = CInt(settings(8))
-                        bml.VisitCount = CInt(settings(9))
+                        bml.RegistTime = CInt(fields(6))
+                        bml.ModifyTime = CInt(fields(7))
+                        bml.VisitTime = CInt(fields(8))
+                        bml.VisitCount = CInt(fields(9))
                     End If
 
                     tmpBMLOrder.Add(bml.Number)

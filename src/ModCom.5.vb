@@ -34,13 +34,13 @@ Partial Module ModCom
                  ByVal parent As Integer, ByVal title As String, ByVal url As String, ByVal comment As String)
 
         Dim tmpValue As BookmarkList
-        Dim index2 As Integer
+        Dim orderCount As Integer
 
         '順番を追加
-        index2 = BMLOrder.Count()
+        orderCount = BMLOrder.Count()
         ' An index at or past the end appends. With 5 numbers in BMLOrder, index 5 or 9 appends,
         ' and index 2 puts number third.
-        If index >= index2 Then
+        If index >= orderCount Then
             'インデックスが要素の数以上の場合
             BMLOrder.Add(number)
         Else
@@ -52,7 +52,7 @@ Partial Module ModCom
         ' there only once.
         Dim tmpBL As New Hashtable
         Dim i As Integer
-        Dim k As Integer
+        Dim regTime As Integer
         For i = 0 To BMLOrder.Count - 1
             If BMLOrder(i) = number Then
                 '追加データならそのデータのインスタンスを入れる
@@ -64,9 +64,9 @@ Partial Module ModCom
                 tmpValue.Comment = comment
                 ' Registration and modification share one timestamp, and a new entry starts with
                 ' no visits.
-                k = CInt(GetNowUnixTimeSecond())
-                tmpValue.RegistTime = k
-                tmpValue.ModifyTime = k
+                regTime = CInt(GetNowUnixTimeSecond())
+                tmpValue.RegistTime = regTime
+                tmpValue.ModifyTime = regTime
                 tmpValue.VisitTime = 0
                 tmpValue.VisitCount = 0
                 tmpBL.Add(BMLOrder(i), tmpValue)
@@ -108,7 +108,7 @@ Partial Module ModCom
         Dim val As BookmarkList
         Dim i As Integer
         Dim k As Integer
-        Dim m As Integer
+        Dim movedFlag As Integer
 
         '順番を追加
         For i = 0 To tmpNodeNum.Length - 1
@@ -126,18 +126,18 @@ Partial Module ModCom
         ' already be gone from BMLOrder, or they appear twice and Hashtable.Add throws.
         Dim newBL As New Hashtable
         For i = 0 To BMLOrder.Count - 1
-            m = 0
+            movedFlag = 0
             For k = 0 To tmpNodeNum.Length - 1
                 If BMLOrder(i) = tmpNodeNum(k) Then
                     '移動してきたデータならそのデータのBookmarkListのインスタンスを入れる
                     newBL.Add(tmpNodeNum(k), tmpbmls(k))
-                    ' m marks a moved entry, whose data comes from tmpbmls, which may carry a new
-                    ' parent, instead of from BMLs.
-                    m = 1
+                    ' movedFlag marks a moved entry, whose data comes from tmpbmls, which may carry
+                    ' a new parent, instead of from BMLs.
+                    movedFlag = 1
                     Exit For
                 End If
             Next k
-            If m = 0 Then
+            If movedFlag = 0 Then
                 val = CType(BMLs(BMLOrder(i)), BookmarkList)
                 ' Unmoved entries are keyed by their own Number, so an entry's Number must equal
                 ' its key in BMLs.
@@ -200,7 +200,7 @@ Partial Module ModCom
     Public Function IsSubItem(ByVal srcItemNum As Integer, ByVal dstNodeNum As Integer) As Boolean
 
         Dim el As BookmarkList
-        Dim idx As BookmarkList
+        Dim parentEl As BookmarkList
         el = CType(BMLs(dstNodeNum), BookmarkList)
 
         '親を順番に取得
@@ -215,8 +215,8 @@ Partial Module ModCom
                 '移動先の親の中に同じIDがあれば移動できない
                 Return True
             End If
-            idx = CType(BMLs(i), BookmarkList)
-            i = idx.Parent
+            parentEl = CType(BMLs(i), BookmarkList)
+            i = parentEl.Parent
         Loop
         Return False
 
@@ -588,10 +588,10 @@ Partial Module ModCom
         Dim pro As New frmLVProperty
 
         ' ■選択されているレコードの種類の取得
-        Dim selkind As String = Form1.ListView1.SelectedItems(0).SubItems(3).Text
+        Dim selKey As String = Form1.ListView1.SelectedItems(0).SubItems(3).Text
 
         ' ■永続化データ取得
-        el = CType(BMLs(CInt(selkind)), BookmarkList)
+        el = CType(BMLs(CInt(selKey)), BookmarkList)
 
         ' ■永続化データより種類Type情報取得
         Dim chkKind As String = el.Kind
@@ -624,10 +624,10 @@ Partial Module ModCom
         Dim pro As New frmLVProperty
 
         ' ■選択されているレコードの種類の取得
-        Dim selkind As String = Form1.ListView1.SelectedItems(0).SubItems(3).Text
+        Dim selKey As String = Form1.ListView1.SelectedItems(0).SubItems(3).Text
 
         ' ■永続化データ取得
-        el = CType(BMLs(CInt(selkind)), BookmarkList)
+        el = CType(BMLs(CInt(selKey)), BookmarkList)
 
         ' ■永続化データより種類Type情報取得
         Dim chkKind As String = el.Kind
@@ -818,7 +818,7 @@ Partial Module ModCom
         Dim pro As New frmLVProperty
 
         ' ■選択されているレコードの種類の取得
-        Dim selkind As String = Form1.ListView1.SelectedItems(0).SubItems(3).Text
+        Dim selKey As String = Form1.ListView1.SelectedItems(0).SubItems(3).Text
 
         If pro.ShowDialog(Form1) = DialogResult.OK Then
 
@@ -831,7 +831,7 @@ Partial Module ModCom
             Dim regTime As Integer
 
             ' ■永続化データ取得
-            el = CType(BMLs(CInt(selkind)), BookmarkList)
+            el = CType(BMLs(CInt(selKey)), BookmarkList)
             '****End of modification 2008.04.02 Ver.1.8.40
 
             ' ■永続化データにプロパティ変更情報登録
@@ -855,7 +855,7 @@ Partial Module ModCom
                 regTime = CInt(GetNowUnixTimeSecond())
                 el.ModifyTime = regTime
 
-                BMLs(CInt(selkind)) = el
+                BMLs(CInt(selKey)) = el
 
                 ' ■データを再表示用に保持
                 DispLVItemSelNum = el.Number
@@ -893,7 +893,7 @@ Partial Module ModCom
         Dim pro As New frmTVProperty
 
         ' ■選択されているレコードの種類の取得
-        Dim selkind As String = Form1.TreeView1.SelectedNode.Name ' NameプロパティにはIDをセット
+        Dim selKey As String = Form1.TreeView1.SelectedNode.Name ' NameプロパティにはIDをセット
 
 
         If pro.ShowDialog(Form1) = DialogResult.OK Then
@@ -903,7 +903,7 @@ Partial Module ModCom
             Dim comment As String = pro.txtComment.Text
 
             ' ■永続化データ取得
-            el = CType(BMLs(CInt(selkind)), BookmarkList)
+            el = CType(BMLs(CInt(selKey)), BookmarkList)
 
             ' ■永続化データにプロパティ変更情報登録
             el.Title = title
@@ -925,10 +925,10 @@ Partial Module ModCom
                 Dim regTime As Integer = CInt(GetNowUnixTimeSecond())
                 el.ModifyTime = regTime
 
-                BMLs(CInt(selkind)) = el
+                BMLs(CInt(selKey)) = el
 
                 ' ■ツリービューの選択状態を復元
-                ShowTreeViewSelNode(CInt(selkind))
+                ShowTreeViewSelNode(CInt(selKey))
 
                 '******ファイル操作******
                 '総数をいれる
@@ -957,10 +957,10 @@ Partial Module ModCom
         Dim pro As New frmLVProperty
 
         ' ■選択されているレコードの種類の取得
-        Dim selkind As String = Form1.TreeView1.SelectedNode.Name ' NameプロパティにはIDをセット
+        Dim selKey As String = Form1.TreeView1.SelectedNode.Name ' NameプロパティにはIDをセット
 
         ' ■永続化データ取得
-        el = CType(BMLs(CInt(selkind)), BookmarkList)
+        el = CType(BMLs(CInt(selKey)), BookmarkList)
 
         ' ■永続化データより種類Type情報取得
         Dim chkKind As String = el.Kind
@@ -1054,23 +1054,23 @@ Partial Module ModCom
     Public Function GetSelItemURL() As Object
 
         Dim el As BookmarkList
-        Dim selKindKey As String
-        Dim dispIndx As Integer
+        Dim selKey As String
+        Dim selCount As Integer
         Dim ret As String = ""
 
         ' ● リストビューで選択されている数を取得
-        dispIndx = Form1.ListView1.SelectedItems.Count
+        selCount = Form1.ListView1.SelectedItems.Count
 
-        If dispIndx < 1 Then
+        If selCount < 1 Then
             ' No selection gives "", a folder gives "D", and otherwise it is the first selected
             ' item's URL, which may itself be empty.
             Return ""
         End If
 
-        selKindKey = Form1.ListView1.SelectedItems(0).SubItems(3).Text
+        selKey = Form1.ListView1.SelectedItems(0).SubItems(3).Text
 
         ' Formコントロールからの選択項目のキーからデータ取得
-        el = CType(BMLs(CInt(selKindKey)), BookmarkList)
+        el = CType(BMLs(CInt(selKey)), BookmarkList)
 
         ' ■永続化データより種類Type情報取得
         If el.Kind = "D" Then
@@ -1091,21 +1091,21 @@ Partial Module ModCom
     Public Function GetSelItemBML() As Object
 
         Dim el As BookmarkList
-        Dim selKindKey As String
-        Dim dispIndx As Integer
+        Dim selKey As String
+        Dim selCount As Integer
 
         ' ● リストビューで選択されている数を取得
-        dispIndx = Form1.ListView1.SelectedItems.Count
+        selCount = Form1.ListView1.SelectedItems.Count
 
-        If dispIndx < 1 Then
+        If selCount < 1 Then
             ' With nothing selected, the entry stored under number 0 is returned instead.
             el = CType(BMLs(0), BookmarkList)
             Return el
         End If
 
-        selKindKey = Form1.ListView1.SelectedItems(0).SubItems(3).Text
+        selKey = Form1.ListView1.SelectedItems(0).SubItems(3).Text
 
-        el = CType(BMLs(CInt(selKindKey)), BookmarkList)
+        el = CType(BMLs(CInt(selKey)), BookmarkList)
 
         Return el
 
@@ -1126,18 +1126,18 @@ Partial Module ModCom
         End If
 
         Dim fvi As FileVersionInfo = FileVersionInfo.GetVersionInfo(fileName)
-        Dim processName As String = fvi.ProductName
-        Dim processInternalName As String = fvi.InternalName
+        Dim fileProductName As String = fvi.ProductName
+        Dim fileInternalName As String = fvi.InternalName
         productMajVer = fvi.ProductMajorPart
         Dim procMinVer As Integer = fvi.ProductMinorPart
 
         If Not String.IsNullOrEmpty(productName) AndAlso Not String.IsNullOrEmpty(internalName) Then
-            If processName = productName AndAlso processInternalName = internalName Then
+            If fileProductName = productName AndAlso fileInternalName = internalName Then
                 Return True
             End If
-        ElseIf Not String.IsNullOrEmpty(productName) AndAlso processName = productName Then
+        ElseIf Not String.IsNullOrEmpty(productName) AndAlso fileProductName = productName Then
             Return True
-        ElseIf Not String.IsNullOrEmpty(internalName) AndAlso processInternalName = internalName Then
+        ElseIf Not String.IsNullOrEmpty(internalName) AndAlso fileInternalName = internalName Then
             Return True
         End If
 

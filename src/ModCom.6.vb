@@ -75,7 +75,7 @@ Partial Module ModCom
     Public Function ProcURLEncode(ByVal url As String) As String
         Dim encodedURL As String
         Dim cnt As Integer
-        Dim patural As String
+        Dim pattern As String
         Dim m As Match
         Dim n As MatchCollection
         Dim add As Integer
@@ -85,9 +85,9 @@ Partial Module ModCom
 
         ' Only runs of Japanese script are escaped. The rest of the address, including existing %
         ' escapes, is left as it is, so nothing is escaped twice.
-        patural = "([\p{IsHiragana}\p{IsKatakana}\p{IsCJKUnifiedIdeographs}\p{IsCJKSymbolsandPunctuation}]+)"
+        pattern = "([\p{IsHiragana}\p{IsKatakana}\p{IsCJKUnifiedIdeographs}\p{IsCJKSymbolsandPunctuation}]+)"
 
-        n = System.Text.RegularExpressions.Regex.Matches(url, patural)
+        n = System.Text.RegularExpressions.Regex.Matches(url, pattern)
         cnt = 0
         add = 0
         ProcURLEncode = ""
@@ -148,8 +148,8 @@ Partial Module ModCom
                 j = CInt(tmpRegistFolderNum)
             End If
             i = BMLsMaxNumber + 1
-            Dim AddDate As String = ""
-            Dim AddFolder As Integer = CInt(tmpRegistFolderNum)
+            Dim AddKind As String = ""
+            Dim AddParent As Integer = CInt(tmpRegistFolderNum)
             Dim AddTitle As String = fr.txtTitle.Text
             Dim AddURL As String = fr.txtURL.Text
             Dim AddComment As String = fr.txtComment.Text
@@ -159,7 +159,7 @@ Partial Module ModCom
             End If
             Dim dIndex As Integer = CInt(GetNextIndexOfBMLOrderForAddData(j))
             DispLVItemSelNum = i
-            ProcAddBMLData(dIndex, i, AddDate, AddFolder, AddTitle, AddURL, AddComment)
+            ProcAddBMLData(dIndex, i, AddKind, AddParent, AddTitle, AddURL, AddComment)
         End If
     End Sub
 
@@ -250,7 +250,7 @@ Partial Module ModCom
             SearchForm.Focus()
         End If
     End Sub
-    Public Sub ProcSearchWord(ByVal item, ByVal str, ByVal upperlower, ByRef matchDataOrder, ByRef matchDatas)
+    Public Sub ProcSearchWord(ByVal item, ByVal str, ByVal upperlower, ByRef resultOrder, ByRef resultDatas)
         Dim i As Integer
         Dim BML As BookmarkList
         Dim t As String
@@ -280,8 +280,8 @@ Partial Module ModCom
                 ' An empty search word matches every entry, because IndexOf returns 0 for it.
                 index = t.IndexOf(str)
                 If index >= 0 Then
-                    matchDataOrder.Add(BML.Number)
-                    matchDatas.Add(BML.Number, BML)
+                    resultOrder.Add(BML.Number)
+                    resultDatas.Add(BML.Number, BML)
                 End If
             End If
         Next

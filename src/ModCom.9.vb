@@ -85,7 +85,7 @@ Partial Module ModCom
         Dim i As Integer
 
         Dim pattern As String = "^コピー \(([0-9]+)\) ～ .+$"
-        Dim replacement As String = "^コピー \([0-9]+\) ～ "
+        Dim prefixPattern As String = "^コピー \([0-9]+\) ～ "
         If (System.IO.Directory.Exists(tmpPath)) Then
             Dim replaced As String
             If Regex.IsMatch(ffName, pattern) Then
@@ -93,7 +93,7 @@ Partial Module ModCom
                 i = CInt(Regex.Replace(ffName, pattern, "$1"))
                 ' The old prefix is stripped so prefixes never stack, as in "コピー (1) ～ コピー (1) ～
                 ' ...".
-                replaced = Regex.Replace(ffName, replacement, "")
+                replaced = Regex.Replace(ffName, prefixPattern, "")
             Else
                 i = 0
                 replaced = ffName
@@ -116,12 +116,12 @@ Partial Module ModCom
         Dim i As Integer
 
         Dim pattern As String = "^コピー \(([0-9]+)\) ～ .+$"
-        Dim replacement As String = "^コピー \([0-9]+\) ～ "
+        Dim prefixPattern As String = "^コピー \([0-9]+\) ～ "
         If (System.IO.File.Exists(tmpPath)) Then
             Dim replaced As String
             If Regex.IsMatch(ffName, pattern) Then
                 i = CInt(Regex.Replace(ffName, pattern, "$1"))
-                replaced = Regex.Replace(ffName, replacement, "")
+                replaced = Regex.Replace(ffName, prefixPattern, "")
             Else
                 i = 0
                 replaced = ffName
@@ -148,8 +148,8 @@ Partial Module ModCom
         Dim len As Integer
         len = byts.Length
 
-        Dim code0 As Integer
-        code0 = 0
+        Dim codeBinary As Integer
+        codeBinary = 0
 
         Dim codeSJIS As Integer = 0
         Dim codeEUC As Integer = 0
@@ -159,7 +159,7 @@ Partial Module ModCom
         '2バイト文字があるか、JIS漢字コードである場合、
         'SJISかEUC-JPかUTF-8と推定する
 
-        Dim _code0 As Integer = 0
+        Dim codeUTF16 As Integer = 0
 
         '0x00～0x06、0x7F、0xFFがあれば、バイナリかUTF-16LEと推定する
         For i = 0 To len - 1
@@ -167,18 +167,18 @@ Partial Module ModCom
             If byts(i) <= &H6 OrElse byts(i) = &H7F OrElse byts(i) = &HFF Then
                 ' Any byte in 0x00–0x06, or 0x7F or 0xFF, rules out all the 8-bit encodings
                 ' checked later.
-                code0 += 1
+                codeBinary += 1
                 ' A 0x00 that follows a byte of 0x7F or below, and is not the first or last byte,
                 ' suggests UTF-16LE text. For example, "A" is encoded as 41 00.
                 If len - 1 > i AndAlso byts(i) = 0 AndAlso i > 0 AndAlso byts(i - 1) <= &H7F Then
-                    _code0 += 1
+                    codeUTF16 += 1
                 End If
             End If
 
         Next
 
-        If code0 > 0 Then
-            If _code0 > 0 Then
+        If codeBinary > 0 Then
+            If codeUTF16 > 0 Then
                 Return (System.Text.Encoding.Unicode)
             End If
             Return Nothing

@@ -130,7 +130,7 @@ Module ModCom
         Dim tmpTxt() As String
         Dim BML As New BookmarkList
         Dim num As Integer
-        Dim max_bml_number, top_number, i, leng As Integer
+        Dim max_bml_number, top_number, i, parent_number As Integer
         Dim tcnt As Long
         Dim tmp_bml_order As ArrayList
         Dim tmp_bmls As Hashtable
@@ -140,7 +140,7 @@ Module ModCom
         tmpTxt = fileTxt.Split(New Char() {ControlChars.Cr, ControlChars.Lf})
 
         tcnt = 0
-        leng = 0
+        parent_number = 0
 
         '一時作業用のBMLOrderとBMLsを作成する
         tmp_bml_order = New ArrayList()
@@ -151,7 +151,7 @@ Module ModCom
         top_number = num
         BML.Number = num
         BML.Kind = "D"
-        BML.Parent = leng
+        BML.Parent = parent_number
         BML.Title = "インポート"
 
         BML.URL = ""
@@ -168,11 +168,11 @@ Module ModCom
         tmp_bmls.Add(BML.Number, BML)
 
         'ファイルを解析しての処理
-        leng = num
+        parent_number = num
         num += 1
 
         max_bml_number = ModCom.ProcImportHtmlSub(tmp_bml_order, _
-         tmp_bmls, tmpTxt, tcnt, 0, leng, num)
+         tmp_bmls, tmpTxt, tcnt, 0, parent_number, num)
 
         'ブックマーク一覧を表示するために
         'データを本データ用の配列にコピーする
@@ -221,7 +221,7 @@ Module ModCom
         Dim reBRGetTitle As Regex
         Dim reBRGetBMTitle As Regex
         Dim titleMatch As Match
-        Dim typeMatch As Match
+        Dim bmTitleMatch As Match
         Dim addDateMatch As Match
         Dim modDateMatch As Match
         Dim visitDateMatch As Match
@@ -244,7 +244,7 @@ Module ModCom
         Dim tmpVisitDate As String
         Dim tmpURL As String
         Dim TMatch As Match
-        Dim LvLimit As Integer
+        Dim subParent As Integer
         Dim AddDate As String
         Dim ModDate As String
         Dim VisDate As String
@@ -312,18 +312,18 @@ Module ModCom
         Addr = ""
         typeFlag = False
         urlFlag = False
-        LvLimit = parent
+        subParent = parent
         BML = Nothing    '変数の初期化
         For i = tcnt To tmpTxt.Length - 1
             '<DL>の行を見つけたら
             If Regex.IsMatch(tmpTxt(CInt(i)), BRStart, Options) Then
                 If level > 0 Then
-                    LvLimit = num
+                    subParent = num
                 End If
                 tcnt = tcnt + 1
                 level = level + 1
                 num = ModCom.ProcImportHtmlSub(tmpBMLOrder, tmpBMLs, _
-                  tmpTxt, tcnt, level, LvLimit, num)
+                  tmpTxt, tcnt, level, subParent, num)
                 i = tcnt
 
                 level = level - 1
@@ -348,8 +348,8 @@ Module ModCom
                 typeFlag = True
             ElseIf Regex.IsMatch(tmpTxt(CInt(i)), BRBookmark, Options) Then
                 'タイトルを取り出す
-                typeMatch = reBRGetBMTitle.Match(tmpTxt(CInt(i)))
-                tmpTitle = typeMatch.Groups(1).ToString()
+                bmTitleMatch = reBRGetBMTitle.Match(tmpTxt(CInt(i)))
+                tmpTitle = bmTitleMatch.Groups(1).ToString()
                 If Not String.IsNullOrEmpty(tmpTitle) Then
                     tmpStr = tmpTitle
                 End If
@@ -440,25 +440,25 @@ Module ModCom
     Public Sub ImportSolleVoBookmarkData(ByVal path As String)
         Dim tmp_bmlOrder As New ArrayList
         Dim tmp_bmls As New Hashtable
-        Dim tmp_bml_order_and_bmls As New ArrayList
+        Dim tmp_expand_nums As New ArrayList
         Const BRTop As String = ">>TOP"
 
         '読込み元ファイルパス、読込みモード指定、ArrayList、Hashtable
         Dim flag As Boolean = CBool(ModCom.ReadBMLFile(path, BRTop, _
-           tmp_bmlOrder, tmp_bmls, tmp_bml_order_and_bmls))
+           tmp_bmlOrder, tmp_bmls, tmp_expand_nums))
 
         If flag = True Then
-            Dim i, max_num, top_girl As Integer
+            Dim i, max_num, top_number As Integer
             Dim BML As BookmarkList
 
-            top_girl = 0
+            top_number = 0
             max_num = ModCom.BMLsMaxNumber + 1
             For i = 0 To tmp_bmlOrder.Count - 1
                 BML = CType(tmp_bmls.Item(tmp_bmlOrder.Item(i)), BookmarkList)
 
                 If BML.Number = 0 Then
                     BML.Number = BML.Number + max_num
-                    top_girl = BML.Number
+                    top_number = BML.Number
                     BML.Parent = 0
                     BML.URL = ""
                 Else
@@ -474,7 +474,7 @@ Module ModCom
 
 
             'ブックマーク一覧を書き直し
-            ModCom.ShowTreeViewSelNode(top_girl)
+            ModCom.ShowTreeViewSelNode(top_number)
 
             ProcAddEditBMLsCount()
 
@@ -497,7 +497,7 @@ Module ModCom
 
         Dim sr As StreamReader = Nothing
         Dim BML As BookmarkList
-        Dim tmp_relation As String
+        Dim tmp_comment As String
         Dim flag As Boolean
         Dim FirstLineFlag As Integer = 0
 
@@ -549,9 +549,9 @@ Module ModCom
                             End If
                         End If
                         BML.URL = ""
-                        tmp_relation = CType(ret(5), String)
-                        tmp_relation = Regex.Replace(tmp_relation, vbNullChar, vbCrLf)
-                        BML.Comment = CType(tmp_relation, String)
+                        tmp_comment = CType(ret(5), String)
+                        tmp_comment = Regex.Replace(tmp_comment, vbNullChar, vbCrLf)
+                        BML.Comment = CType(tmp_comment, String)
                     Else
                         '-> フォルダ以外のデータに取得したデータをセット
                         BML.Number = CType(ret(0), Integer)
@@ -559,9 +559,9 @@ Module ModCom
                         BML.Parent = CType(ret(2), Integer)
                         BML.Title = CType(ret(3), String)
                         BML.URL = CType(ret(4), String)
-                        tmp_relation = CType(ret(5), String)
-                        tmp_relation = Regex.Replace(tmp_relation, vbNullChar, vbCrLf)
-                        BML.Comment = CType(tmp_relation, String)
+                        tmp_comment = CType(ret(5), String)
+                        tmp_comment = Regex.Replace(tmp_comment, vbNullChar, vbCrLf)
+                        BML.Comment = CType(tmp_comment, String)
                     End If
 
                     '書き込み用配列、ハッシュにデータを入れる
