@@ -24,18 +24,18 @@ Partial Public Class Form1
         selectedData = ListView1.SelectedItems.Item(0).SubItems.Item(1).Text
         ' The key is kept as text because Nodes.Find matches node names. CInt below throws if the
         ' column is not numeric.
-        Dim dInt As String = ListView1.SelectedItems.Item(0).SubItems.Item(3).Text
+        Dim lvNumber As String = ListView1.SelectedItems.Item(0).SubItems.Item(3).Text
         If selectedData = "フォルダ" Then 'フォルダ
             Dim result() As TreeNode
             ' Searches every level of the tree, not just the roots.
-            result = TreeView1.Nodes.Find(dInt, True)
+            result = TreeView1.Nodes.Find(lvNumber, True)
             If result.Length > 0 Then
                 TreeView1.SelectedNode = result(0)
                 ' OpenNodeNum changes only when the node is found, but the list is reloaded for
                 ' the key either way.
                 OpenNodeNum = CInt(TreeView1.SelectedNode.Name)
             End If
-            Call ShowListView(CInt(dInt))
+            Call ShowListView(CInt(lvNumber))
 
         ElseIf String.IsNullOrEmpty(selectedData) = False AndAlso selectedData <> "フォルダ" Then 'フォルダ以外
             ' A setting that matches none of these strings opens nothing and shows no message.
@@ -177,10 +177,10 @@ Partial Public Class Form1
             Else
                 'アイテム上の場合
 
-                Dim dInt As String = iItem.SubItems.Item(3).Text
+                Dim lvNumber As String = iItem.SubItems.Item(3).Text
                 ' Column 3 holds the BMLs key. The entry's Kind, not the column 1 text, decides
                 ' the menu here.
-                bml = CType(BMLs.Item(CInt(dInt)), BookmarkList)
+                bml = CType(BMLs.Item(CInt(lvNumber)), BookmarkList)
                 Dim sKind As String = bml.Kind
 
                 ' Folders get title copy, properties, cut, copy and delete, but no open entries
@@ -223,169 +223,169 @@ Partial Public Class Form1
 
                 Else
                     'フォルダ以外の場合
-                    Dim iResult As Integer = 0
+                    Dim shownFlag As Integer = 0
 
                     'IE
                     If OptChkBoxOpen.Item("IE") = "1" Then
                         ' Each browser entry below appears only when its option value is exactly
-                        ' "1"; any other value hides it. iResult becomes 1 once any entry is
+                        ' "1"; any other value hides it. shownFlag becomes 1 once any entry is
                         ' shown.
                         Me.LVCtxMnuOpenIE.Visible = True
-                        iResult = 1
+                        shownFlag = 1
                     Else
                         Me.LVCtxMnuOpenIE.Visible = False
                     End If
                     'Firefox
                     If OptChkBoxOpen.Item("Firefox") = "1" Then
                         Me.LVCtxMnuOpenFirefox.Visible = True
-                        iResult = 1
+                        shownFlag = 1
                     Else
                         Me.LVCtxMnuOpenFirefox.Visible = False
                     End If
                     'Chrome
                     If OptChkBoxOpen.Item("Chrome") = "1" Then
                         Me.LVCtxMnuOpenChrome.Visible = True
-                        iResult = 1
+                        shownFlag = 1
                     Else
                         Me.LVCtxMnuOpenChrome.Visible = False
                     End If
                     'Opera
                     If OptChkBoxOpen.Item("Opera") = "1" Then
                         Me.LVCtxMnuOpenOpera.Visible = True
-                        iResult = 1
+                        shownFlag = 1
                     Else
                         Me.LVCtxMnuOpenOpera.Visible = False
                     End If
                     'Sleipnir
                     If OptChkBoxOpen.Item("Sleipnir") = "1" Then
                         Me.LVCtxMnuOpenSleipnir.Visible = True
-                        iResult = 1
+                        shownFlag = 1
                     Else
                         Me.LVCtxMnuOpenSleipnir.Visible = False
                     End If
                     'Luna
                     If OptChkBoxOpen.Item("Luna") = "1" Then
                         Me.LVCtxMnuOpenLuna.Visible = True
-                        iResult = 1
+                        shownFlag = 1
                     Else
                         Me.LVCtxMnuOpenLuna.Visible = False
                     End If
                     'SeaMonkey
                     If OptChkBoxOpen.Item("SM") = "1" Then
                         Me.LVCtxMnuOpenSM.Visible = True
-                        iResult = 1
+                        shownFlag = 1
                     Else
                         Me.LVCtxMnuOpenSM.Visible = False
                     End If
                     'Netscape9
                     If OptChkBoxOpen.Item("NS9") = "1" Then
                         Me.LVCtxMnuOpenNS9.Visible = True
-                        iResult = 1
+                        shownFlag = 1
                     Else
                         Me.LVCtxMnuOpenNS9.Visible = False
                     End If
                     'Netscape7
                     If OptChkBoxOpen.Item("NS7") = "1" Then
                         Me.LVCtxMnuOpenNS7.Visible = True
-                        iResult = 1
+                        shownFlag = 1
                     Else
                         Me.LVCtxMnuOpenNS7.Visible = False
                     End If
                     'Netscape4
                     If OptChkBoxOpen.Item("NS4") = "1" Then
                         Me.LVCtxMnuOpenNS4.Visible = True
-                        iResult = 1
+                        shownFlag = 1
                     Else
                         Me.LVCtxMnuOpenNS4.Visible = False
                     End If
                     'Safari
                     If OptChkBoxOpen.Item("Safari") = "1" Then
                         Me.LVCtxMnuOpenSafari.Visible = True
-                        iResult = 1
+                        shownFlag = 1
                     Else
                         Me.LVCtxMnuOpenSafari.Visible = False
                     End If
                     'Hidemaru
                     If OptChkBoxOpen.Item("Hide") = "1" Then
                         Me.LVCtxMnuOpenHide.Visible = True
-                        iResult = 1
+                        shownFlag = 1
                     Else
                         Me.LVCtxMnuOpenHide.Visible = False
                     End If
                     'IE tester Default
                     If OptChkBoxOpen.Item("IETestDef") = "1" Then
                         Me.LVCtxMnuOpenIETestDef.Visible = True
-                        iResult = 1
+                        shownFlag = 1
                     Else
                         Me.LVCtxMnuOpenIETestDef.Visible = False
                     End If
                     'IE tester All
                     If OptChkBoxOpen.Item("IETestAll") = "1" Then
                         Me.LVCtxMnuOpenIETestAll.Visible = True
-                        iResult = 1
+                        shownFlag = 1
                     Else
                         Me.LVCtxMnuOpenIETestAll.Visible = False
                     End If
                     'IE tester 876
                     If OptChkBoxOpen.Item("IETest876") = "1" Then
                         Me.LVCtxMnuOpenIETest876.Visible = True
-                        iResult = 1
+                        shownFlag = 1
                     Else
                         Me.LVCtxMnuOpenIETest876.Visible = False
                     End If
                     'IE tester 87
                     If OptChkBoxOpen.Item("IETest87") = "1" Then
                         Me.LVCtxMnuOpenIETest87.Visible = True
-                        iResult = 1
+                        shownFlag = 1
                     Else
                         Me.LVCtxMnuOpenIETest87.Visible = False
                     End If
                     'IE tester 8
                     If OptChkBoxOpen.Item("IETest8") = "1" Then
                         Me.LVCtxMnuOpenIETest8.Visible = True
-                        iResult = 1
+                        shownFlag = 1
                     Else
                         Me.LVCtxMnuOpenIETest8.Visible = False
                     End If
                     'IE tester 7
                     If OptChkBoxOpen.Item("IETest7") = "1" Then
                         Me.LVCtxMnuOpenIETest7.Visible = True
-                        iResult = 1
+                        shownFlag = 1
                     Else
                         Me.LVCtxMnuOpenIETest7.Visible = False
                     End If
                     'IE tester 6
                     If OptChkBoxOpen.Item("IETest6") = "1" Then
                         Me.LVCtxMnuOpenIETest6.Visible = True
-                        iResult = 1
+                        shownFlag = 1
                     Else
                         Me.LVCtxMnuOpenIETest6.Visible = False
                     End If
                     'IE tester 55
                     If OptChkBoxOpen.Item("IETest55") = "1" Then
                         Me.LVCtxMnuOpenIETest55.Visible = True
-                        iResult = 1
+                        shownFlag = 1
                     Else
                         Me.LVCtxMnuOpenIETest55.Visible = False
                     End If
                     '任意ブラウザ1
                     If OptChkBoxOpen.Item("Any1") = "1" Then
                         Me.LVCtxMnuOpenAny1.Visible = True
-                        iResult = 1
+                        shownFlag = 1
                     Else
                         Me.LVCtxMnuOpenAny1.Visible = False
                     End If
                     '任意ブラウザ2
                     If OptChkBoxOpen.Item("Any2") = "1" Then
                         Me.LVCtxMnuOpenAny2.Visible = True
-                        iResult = 1
+                        shownFlag = 1
                     Else
                         Me.LVCtxMnuOpenAny2.Visible = False
                     End If
 
                     ' Separator 8 is shown only when at least one open entry is visible. It is
                     ' hidden together with the open entries in the other branches.
-                    If iResult = 0 Then
+                    If shownFlag = 0 Then
                         Me.ToolStripSeparator8.Visible = False
                     Else
                         Me.ToolStripSeparator8.Visible = True
@@ -501,16 +501,16 @@ Partial Public Class Form1
             ' With several items selected, landing on any of them is refused, matched by the key
             ' in column 3.
             Dim i As Integer
-            Dim j As Integer = 0
+            Dim dstSelFlag As Integer = 0
             If tmpSelCount > 1 Then
                 For i = 0 To tmpSelCount - 1
                     If dstItem.SubItems.Item(3).Text = ListView1.SelectedItems.Item(i).SubItems.Item(3).Text Then
-                        j = 1
+                        dstSelFlag = 1
                         Exit For
                     End If
                 Next
             End If
-            If j = 1 Then
+            If dstSelFlag = 1 Then
                 iResult = -1
             End If
         End If
@@ -667,12 +667,12 @@ Partial Public Class Form1
         aLvItemMarkerPosition = GetLVItemMarkerPosition(dstItem, pntLv)
 
 
-        Dim iInt As Integer
+        Dim dstInt As Integer
         Dim bml As BookmarkList
-        iInt = dstItem.SubItems.Item(3).Text
+        dstInt = dstItem.SubItems.Item(3).Text
         ' The destination bookmark's Parent is passed to the move routine along with the
         ' destination key.
-        bml = CType(BMLs.Item(iInt), BookmarkList)
+        bml = CType(BMLs.Item(dstInt), BookmarkList)
         Dim iParent As Integer = bml.Parent
 
         Dim aKind As Integer
@@ -705,13 +705,12 @@ Partial Public Class Form1
 
         Dim sPos As String = "LV"
 
-        ' Despite its name, this holds the dragged item's key. It is passed to SetTopNodeNum
-        ' before the move and rebuild.
-        Dim aDstInt As Integer = srcItem.SubItems.Item(3).Text
+        ' The dragged item's key. It is passed to SetTopNodeNum before the move and rebuild.
+        Dim aSrcInt As Integer = srcItem.SubItems.Item(3).Text
 
-        Call SetTopNodeNum(aDstInt)
+        Call SetTopNodeNum(aSrcInt)
 
-        Call ProcMoveAndRebuildBMLData(aSelInt, iInt, aKind, iParent, sPos)
+        Call ProcMoveAndRebuildBMLData(aSelInt, dstInt, aKind, iParent, sPos)
 
     End Sub
 

@@ -177,10 +177,10 @@ Partial Public Class Form1
 
 	End Sub
 
-	Private Sub OLD_dddd()
+	Private Sub OLD_MnuFileImportHtml()
 		Dim TmpBML As BookmarkList
 		Dim Codepage As String
-		Dim iii As Integer
+		Dim CodepageFlg As Integer
 		Dim DLTAGFlg As Integer
 		Dim LineNumber As Integer
 		Dim DLCount As Integer
@@ -190,14 +190,14 @@ Partial Public Class Form1
 		Dim NewKey As Integer 'フォルダの場合ブックマークの番号の設定
 		Dim Dlg As OpenFileDialog = New OpenFileDialog()
 		LineNumber = 0
-		iii = 0
+		CodepageFlg = 0
 		Codepage = ""
 		Dim FileCodepageOptionHtml As RegexOptions
 		Dim ParentNum As Integer
 		Dim FName2 As String
 		Dim FileCodepagePtrn As String
 		Dim RegCodepage As Regex
-		Dim UTF8Checked As Integer = 0
+		Dim NotUTF8Flg As Integer = 0
 		FileCodepagePtrn = "<META HTTP-EQUIV=""Content-Type"" CONTENT=""text/html; charset=(\-_a-zA-Z0-9+)"">"
 		FileCodepageOptionHtml = RegexOptions.IgnoreCase
 		RegCodepage = New Regex(FileCodepagePtrn, CType(FileCodepageOptionHtml, RegexOptions))
@@ -229,13 +229,13 @@ Partial Public Class Form1
 					Try
 						While ioReader2.EndOfStream <> True
 							LineData = ioReader2.ReadLine()
-							If iii = 0 Then
+							If CodepageFlg = 0 Then
 								CodeMatch = RegCodepage.Match(LineData)
 								Codepage = CodeMatch.Groups(1).ToString()
 								If String.IsNullOrEmpty(Codepage) = False Then
-									iii = 1
+									CodepageFlg = 1
 									If Regex.IsMatch(Codepage, "UTF-8", CType(FileCodepageOptionHtml, RegexOptions)) = False Then
-										UTF8Checked = 1
+										NotUTF8Flg = 1
 										Exit Try
 									End If
 								End If
@@ -274,7 +274,7 @@ Partial Public Class Form1
 
 									Dim RegTimesMatch As Match
 
-									Dim RegTimesOneah As Match
+									Dim RegTimesMatch2 As Match
 
 									Dim RegTimesPtrn2 As String = "<DT><H3(?: FOLDED)? ADD_DATE=""([0-9]+)"">([^<]+)</H3>"
 									Dim RegTimes2 As Regex
@@ -296,16 +296,16 @@ Partial Public Class Form1
 									If String.IsNullOrEmpty(RegTimesR) = False Then
 										FolderTmFlg = 1
 									Else
-										RegTimesOneah = RegTimes2.Match(LineData)
-										RegTimesA = RegTimesOneah.Groups(1).ToString()
-										RegTimesR = RegTimesOneah.Groups(2).ToString()
+										RegTimesMatch2 = RegTimes2.Match(LineData)
+										RegTimesA = RegTimesMatch2.Groups(1).ToString()
+										RegTimesR = RegTimesMatch2.Groups(2).ToString()
 
 										If String.IsNullOrEmpty(RegTimesR) = False Then
 											FolderTmFlg = 1
 										Else
-											Dim RegTimesOneah2 As Match = RegTimes3.Match(LineData)
-											RegTimesA = RegTimesOneah2.Groups(1).ToString()
-											RegTimesR = RegTimesOneah2.Groups(2).ToString()
+											Dim RegTimesMatch3 As Match = RegTimes3.Match(LineData)
+											RegTimesA = RegTimesMatch3.Groups(1).ToString()
+											RegTimesR = RegTimesMatch3.Groups(2).ToString()
 
 											If String.IsNullOrEmpty(RegTimesR) = False Then
 												FolderTmFlg = 1
@@ -377,7 +377,7 @@ Partial Public Class Form1
 
 				End Try
 
-				If UTF8Checked = 1 Then
+				If NotUTF8Flg = 1 Then
 					If String.IsNullOrEmpty(Codepage) = False Then
 						Try
 							ioReader2 = New StreamReader(FName2, Encoding.GetEncoding(Codepage))
@@ -612,14 +612,14 @@ Partial Public Class Form1
 		SelectedLVItems = ListView1.SelectedItems.Count
 		If SelectedLVItems < 1 Then
 			'張り付けるアイテムが選択されていない場合
-			Dim MaxIndex As Integer = ListView1.Items.Count
-			Dim MaxIndex2 As Integer = ListView1.Items.Count - 1
-			If MaxIndex < 1 Then
+			Dim ItemCount As Integer = ListView1.Items.Count
+			Dim LastIndex As Integer = ListView1.Items.Count - 1
+			If ItemCount < 1 Then
 				'リストのアイテムが0件の場合、選択された項目の下に追加
 				PastePointKey = ParentKey
 			Else
 				'リストのアイテムが1件以上ある場合、その一番下に追加
-				PastePointKey = CType(ListView1.Items(MaxIndex2).SubItems(3).Text, Integer)
+				PastePointKey = CType(ListView1.Items(LastIndex).SubItems(3).Text, Integer)
 			End If
 		Else
 			'張り付けるアイテムが選択されている場合、その一番上に追加
@@ -741,13 +741,13 @@ Partial Public Class Form1
 	''' False, the tree node's properties are shown instead.
 	''' </summary>
 	Private Sub ToolBtnProperty_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolBtnProperty.Click
-		Dim EvacStat As Boolean = False
+		Dim LVPropertyShown As Boolean = False
 
 		If ListView1.Focused = True Then
-			EvacStat = ShowPropertyLV()
+			LVPropertyShown = ShowPropertyLV()
 		End If
 
-		If EvacStat = False Then
+		If LVPropertyShown = False Then
 			ShowPropertyTV()
 		End If
 	End Sub

@@ -13,11 +13,11 @@ Public Class frmAddFolder
     Private Sub frmAddFolder_Load(ByVal sender As System.Object, _
             ByVal e As System.EventArgs) Handles MyBase.Load
 
-        AddFolder()
+        EditAddFolder()
     End Sub
 
     'フォームの作成
-    Private Sub AddFolder()
+    Private Sub EditAddFolder()
         Dim [oF] As Form1 = CType(Me.Owner, Form1)
 
         ' The position comes from the strings saved in FormClosing. CInt needs them to hold whole

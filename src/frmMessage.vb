@@ -1,11 +1,11 @@
 Public Class frmMessage
 
     Private Sub frmMessage_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Call ShowMessage()
+        Call EditMessage()
     End Sub
 
 
-    Private Sub ShowMessage()
+    Private Sub EditMessage()
 
         Dim f As Form1 = CType(Me.Owner, Form1)
 

@@ -16,8 +16,8 @@ Public Class frmSearch
         ' frmSerch 用ContextMenu の 表示・非表示
         SetContextMenu2ForFrmSearch()
 
-        ' 検索処理
-        SearchWord()
+        ' 検索画面の設定
+        SetWindowForFrmSearch()
 
     End Sub ' frmSearch_Load
 
@@ -492,13 +492,13 @@ Public Class frmSearch
     End Sub ' SetContextMenu2ForFrmserch
 
     ''' <summary>
-    ''' Despite its name this performs no search. It restores the window bounds and builds the
-    ''' result columns. It must run only once per form instance, because each call appends three
-    ''' more columns and FormClosing reads the widths from indexes 0 to 2.
+    ''' Restores the window bounds and builds the result columns. It must run only once per form
+    ''' instance, because each call appends three more columns and FormClosing reads the widths
+    ''' from indexes 0 to 2.
     ''' </summary>
-    Private Sub SearchWord()
+    Private Sub SetWindowForFrmSearch()
 
-        ' 検索処理
+        ' 検索画面の設定
 
         ' フォーム ウインドウへの親ウインドウの関連付けを解除
         If Me.Owner IsNot Nothing Then
@@ -540,7 +540,7 @@ Public Class frmSearch
         ' フォーカス設定
         txtSchWord.Focus()
 
-    End Sub ' SearchWord
+    End Sub ' SetWindowForFrmSearch
 
     ''' <summary>
     ''' Setting DialogResult alone closes only a form shown with ShowDialog, so Close is still
@@ -1080,8 +1080,9 @@ Public Class frmSearch
 
 
     ''' <summary>
-    ''' Saves the bounds and column widths into FSWin as text so that SearchWord can restore them on
-    ''' the next open. Indexes 0 to 2 rely on SearchWord having added exactly three columns.
+    ''' Saves the bounds and column widths into FSWin as text so that SetWindowForFrmSearch can
+    ''' restore them on the next open. Indexes 0 to 2 rely on SetWindowForFrmSearch having added
+    ''' exactly three columns.
     ''' </summary>
     Private Sub frmSearch_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 

@@ -1,6 +1,6 @@
 Public Class frmSettingOption
 
-    Private Sub frmSetOption_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmSettingOption_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.DoubleBuffered = True
         Call EditSettingOption()
     End Sub
