@@ -150,7 +150,6 @@ Public Class ClsAPI
     ByVal defaultValue As String, _
     ByVal ININame As String) As String
 
-        Dim MyString As String
         Dim sb As New StringBuilder
         ' The capacity and the nSize of 1000 below must stay equal. The call writes at most 999
         ' characters plus a terminator, so longer values come back cut short.
@@ -158,7 +157,6 @@ Public Class ClsAPI
         GetPrivateProfileString _
         (Section, KEY, defaultValue, _
             sb, 1000, ININame)
-        MyString = Replace(sb.ToString(), Chr(0), "")
         Return sb.ToString()
     End Function
 

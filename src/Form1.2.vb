@@ -124,14 +124,12 @@ Partial Public Class Form1
     Private Sub ListView1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListView1.MouseDown
         Dim iItem As ListViewItem
         Dim lv As ListView
-        Dim pntLv As Point
         Dim bml As BookmarkList
 
         ' Only a right-click changes menu visibility. Every branch sets each entry explicitly,
         ' because Visible persists and would otherwise carry over from the previous right-click.
         If e.Button = Windows.Forms.MouseButtons.Right Then
             lv = DirectCast(sender, ListView)
-            pntLv = lv.PointToClient(New System.Drawing.Point(e.X, e.Y))
 
             'マウスのある位置のアイテムを取得
             iItem = lv.GetItemAt(e.X, e.Y)
@@ -464,7 +462,6 @@ Partial Public Class Form1
         Dim srcItem As ListViewItem
         Dim srcInt As Integer
         Dim dstInt As Integer
-        Dim srcIndex As Integer
         Dim dstIndex As Integer
 
         ' The first selected item is the source for the neighbour checks below. The key columns
@@ -473,7 +470,6 @@ Partial Public Class Form1
         srcInt = srcItem.SubItems.Item(3).Text
         dstInt = dstItem.SubItems.Item(3).Text
 
-        srcIndex = srcItem.Index
         dstIndex = dstItem.Index
 
         Dim aLvItemMarkerPosition As LVItemMarkerPosition

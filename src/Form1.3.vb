@@ -15,8 +15,6 @@ Partial Public Class Form1
 	''' </summary>
 	Private Sub MnuFileNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuFileNew.Click
 		Dim TopBookmarkList As BookmarkList
-		Dim SFDialog As SaveFileDialog = New SaveFileDialog()
-		Dim OFDialog As OpenFileDialog = New OpenFileDialog()
 		' The current path is captured here, before it is cleared below, so a save from this
 		' dialog goes to the file already open.
 		Dim SavedFileName As String = BMLFilePath
@@ -200,7 +198,7 @@ Partial Public Class Form1
 		Dim NotUTF8Flg As Integer = 0
 		FileCodepagePtrn = "<META HTTP-EQUIV=""Content-Type"" CONTENT=""text/html; charset=(\-_a-zA-Z0-9+)"">"
 		FileCodepageOptionHtml = RegexOptions.IgnoreCase
-		RegCodepage = New Regex(FileCodepagePtrn, CType(FileCodepageOptionHtml, RegexOptions))
+		RegCodepage = New Regex(FileCodepagePtrn, FileCodepageOptionHtml)
 		Dim TITLEFlg As Integer = 0
 		DLTAGFlg = 0
 		DLBraceCount = 1
@@ -234,7 +232,7 @@ Partial Public Class Form1
 								Codepage = CodeMatch.Groups(1).ToString()
 								If String.IsNullOrEmpty(Codepage) = False Then
 									CodepageFlg = 1
-									If Regex.IsMatch(Codepage, "UTF-8", CType(FileCodepageOptionHtml, RegexOptions)) = False Then
+									If Regex.IsMatch(Codepage, "UTF-8", FileCodepageOptionHtml) = False Then
 										NotUTF8Flg = 1
 										Exit Try
 									End If
@@ -250,15 +248,15 @@ Partial Public Class Form1
 								Dim DLEndPattern As String = "</DL><P>"
 								Dim RegDLEnd As Regex
 
-								DLOpt = CType(FileCodepageOptionHtml, RegexOptions)
+								DLOpt = FileCodepageOptionHtml
 
-								RegDL = New Regex(DLPattern, CType(DLOpt, RegexOptions))
-								RegDLEnd = New Regex(DLEndPattern, CType(DLOpt, RegexOptions))
+								RegDL = New Regex(DLPattern, DLOpt)
+								RegDLEnd = New Regex(DLEndPattern, DLOpt)
 
 
-								If Regex.IsMatch(LineData, DLPattern, CType(DLOpt, RegexOptions)) = True Then
+								If Regex.IsMatch(LineData, DLPattern, DLOpt) = True Then
 									DLBraceCount = DLBraceCount + 1
-								ElseIf Regex.IsMatch(LineData, DLEndPattern, CType(DLOpt, RegexOptions)) = True Then
+								ElseIf Regex.IsMatch(LineData, DLEndPattern, DLOpt) = True Then
 									DLBraceCount = DLBraceCount - 1
 								Else
 
@@ -284,9 +282,9 @@ Partial Public Class Form1
 									Dim RegTimes3 As Regex
 
 
-									RegTimes = New Regex(RegTimesPtrn, CType(FileCodepageOptionHtml, RegexOptions))
-									RegTimes2 = New Regex(RegTimesPtrn2, CType(FileCodepageOptionHtml, RegexOptions))
-									RegTimes3 = New Regex(RegTimesPtrn3, CType(FileCodepageOptionHtml, RegexOptions))
+									RegTimes = New Regex(RegTimesPtrn, FileCodepageOptionHtml)
+									RegTimes2 = New Regex(RegTimesPtrn2, FileCodepageOptionHtml)
+									RegTimes3 = New Regex(RegTimesPtrn3, FileCodepageOptionHtml)
 
 									RegTimesMatch = RegTimes.Match(LineData)
 									RegTimesA = RegTimesMatch.Groups(1).ToString()
@@ -346,11 +344,11 @@ Partial Public Class Form1
 								Dim DLPattern As String = "<H1>.+</H1>"
 								Dim RegDL As Regex
 								Dim DLOpt As RegexOptions
-								DLOpt = CType(FileCodepageOptionHtml, RegexOptions)
+								DLOpt = FileCodepageOptionHtml
 
 
-								RegDL = New Regex(DLPattern, CType(DLOpt, RegexOptions))
-								If Regex.IsMatch(LineData, DLPattern, CType(DLOpt, RegexOptions)) = True Then
+								RegDL = New Regex(DLPattern, DLOpt)
+								If Regex.IsMatch(LineData, DLPattern, DLOpt) = True Then
 									DLTAGFlg = 1
 								End If
 
@@ -359,9 +357,9 @@ Partial Public Class Form1
 								Dim RegTitle As Regex
 								Dim TitleOpt As RegexOptions
 
-								TitleOpt = CType(FileCodepageOptionHtml, RegexOptions)
-								RegTitle = New Regex(TitlePattern, CType(TitleOpt, RegexOptions))
-								If Regex.IsMatch(LineData, TitlePattern, CType(TitleOpt, RegexOptions)) = True Then
+								TitleOpt = FileCodepageOptionHtml
+								RegTitle = New Regex(TitlePattern, TitleOpt)
+								If Regex.IsMatch(LineData, TitlePattern, TitleOpt) = True Then
 									TITLEFlg = 1
 								End If
 
@@ -520,9 +518,6 @@ Partial Public Class Form1
 			SelectedLVItemKeyID(i) = ListView1.SelectedItems(i).SubItems(3).Text
 			LVCopyTopBMLOrder.Add(SelectedLVItemKeyID(i))
 		Next
-
-		Dim selBookmarkList As BookmarkList = CType(BMLs(SelectedLVItemKeyID(0)), BookmarkList)
-		Dim ParentItemNumber As Integer = selBookmarkList.Parent
 
 		ProcCopyItem(SelectedLVItemKeyID)
 

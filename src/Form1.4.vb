@@ -431,7 +431,7 @@ Partial Public Class Form1
         ' Timer1 runs while a node is dragged. MousePosition is in screen coordinates, so it is
         ' converted to TreeView1 client coordinates before any hit test or edge check.
         Dim pt As System.Drawing.Point = TreeView1.PointToClient( _
-          New System.Drawing.Point(CType(System.Windows.Forms.Control.MousePosition, System.Drawing.Size)))
+          System.Windows.Forms.Control.MousePosition)
 
         ' When the cursor is over no node (outside the tree, or below the last node), the tick
         ' does nothing, so there is no scrolling there.
@@ -457,7 +457,7 @@ Partial Public Class Form1
         ' This mirrors Timer1_Tick for ListView1: screen position to client position, then a hit
         ' test on the item under the cursor.
         Dim pt As System.Drawing.Point = ListView1.PointToClient( _
-            New System.Drawing.Point(CType(System.Windows.Forms.Control.MousePosition, System.Drawing.Size)))
+            System.Windows.Forms.Control.MousePosition)
 
         Dim lvi As ListViewItem = ListView1.GetItemAt(pt.X, pt.Y)
         ' Over an empty area of the list, or outside it, the tick ends without scrolling.

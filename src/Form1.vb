@@ -32,9 +32,8 @@ Partial Public Class Form1
         '=== OS 調査 ===========================================================
 
         Dim intOSType As Integer = 0
-        Dim strOSDsplName As String
 
-        strOSDsplName = GetOSVersion(intOSType)
+        GetOSVersion(intOSType)
 
         ' The form icon is copied to the tray only when GetOSVersion reports 6 or higher. The tray
         ' icon is made visible in either case.
@@ -109,8 +108,6 @@ Partial Public Class Form1
     Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         Dim objResult As DialogResult
-        Dim sfdBML As New SaveFileDialog()
-        Dim ofdPhQ As New OpenFileDialog()
 
         Dim filePath As String
         filePath = BMLFilePath
@@ -118,7 +115,7 @@ Partial Public Class Form1
         'ユーザーが一つでもデータを編集していればチェックする
         If EditBMLsCount > 0 AndAlso BMLs.Count > 0 Then
             Dim objConfSave As New frmFinConfSave()
-            objResult = objConfSave.ShowDialog(CType(Me, IWin32Window))
+            objResult = objConfSave.ShowDialog(Me)
             objConfSave.Dispose()
 
             If objResult = System.Windows.Forms.DialogResult.Yes Then
@@ -295,8 +292,6 @@ Partial Public Class Form1
         'リストアイテムなら新しくノードを作ってあげる必要があるというわけだ
         'ノードなら新しいノードを作らなくてもさっき掴んでるノードをもらえばいい
         'いずれにせよ、ドラッグした先をさがさなくちゃね
-        Dim targetPoint As Point = objTreeView.PointToClient(New Point(e.X, e.Y))
-
         ' Tree nodes and list items are handled separately: a dropped ListViewItem needs a new
         ' node, while a TreeNode is moved as it is.
         If e.Data.GetDataPresent(GetType(TreeNode)) Then

@@ -48,8 +48,8 @@ Module ModChrome
                     Exit For
                 End If
             End If
-            If wnd.className.ToString = ClassNameChrome3 Then
-                If wnd.title.ToString = DefaultTitleChrome OrElse (Text.RegularExpressions.Regex.IsMatch(wnd.title.ToString, TitlePatternChrome)) Then
+            If wnd.className = ClassNameChrome3 Then
+                If wnd.title = DefaultTitleChrome OrElse (Text.RegularExpressions.Regex.IsMatch(wnd.title, TitlePatternChrome)) Then
                     'タイトルが「title - DefaultTitleChrome」(複数の場合、いずれか)と一致する場合
                     hWndOpened = wnd.hWnd
                     Exit For
@@ -63,12 +63,11 @@ Module ModChrome
             System.Diagnostics.Process.Start(pFile, URL)
         Else
             'すでにそのサイトを開いている場合の処理
-            Dim bRet As Long
             If Form1.chkBoxNewTab.Checked Then
-                bRet = ClsAPI.SetForegroundWindow(hWndOpened)
+                ClsAPI.SetForegroundWindow(hWndOpened)
                 System.Diagnostics.Process.Start(pFile, URL)
             Else
-                bRet = ClsAPI.SetForegroundWindow(hWndOpened)
+                ClsAPI.SetForegroundWindow(hWndOpened)
                 System.Diagnostics.Process.Start(pFile, URL)
             End If
         End If

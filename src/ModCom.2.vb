@@ -14,7 +14,6 @@ Partial Module ModCom
         ' re-sets every entry.
         Dim fileIcon As Icon
         Dim p As String
-        Dim r As IntPtr
         ' A single SHFILEINFO is reused for every browser. Each call overwrites hIcon, so the icon
         ' must be taken from it right after its own call and before the next browser is queried.
         Dim SHFIF As ClsAPI.SHFILEINFO = New ClsAPI.SHFILEINFO
@@ -32,7 +31,7 @@ Partial Module ModCom
             If System.IO.File.Exists(p) AndAlso _
                             System.IO.Path.GetExtension(p) = PathExtExe Then
                 'アイコンを取得
-                r = ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
+                ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
                                 System.Runtime.InteropServices.Marshal.SizeOf(SHFIF), _
                                 ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
                 ' Each ToBitmap call below returns a new Bitmap, so every button and menu item
@@ -88,7 +87,7 @@ Partial Module ModCom
             If System.IO.File.Exists(p) AndAlso _
                             System.IO.Path.GetExtension(p) = PathExtExe Then
                 'アイコンを取得
-                r = ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
+                ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
                                 System.Runtime.InteropServices.Marshal.SizeOf(SHFIF), _
                                 ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
                 fileIcon = Icon.FromHandle(SHFIF.hIcon)
@@ -131,7 +130,7 @@ Partial Module ModCom
             If System.IO.File.Exists(p) AndAlso _
                             System.IO.Path.GetExtension(p) = PathExtExe Then
                 'アイコンを取得
-                r = ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
+                ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
                                 System.Runtime.InteropServices.Marshal.SizeOf(SHFIF), _
                                 ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
                 fileIcon = Icon.FromHandle(SHFIF.hIcon)
@@ -174,7 +173,7 @@ Partial Module ModCom
             If System.IO.File.Exists(p) AndAlso _
                             System.IO.Path.GetExtension(p) = PathExtExe Then
                 'アイコンを取得
-                r = ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
+                ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
                                 System.Runtime.InteropServices.Marshal.SizeOf(SHFIF), _
                                 ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
                 fileIcon = Icon.FromHandle(SHFIF.hIcon)
@@ -217,7 +216,7 @@ Partial Module ModCom
             If System.IO.File.Exists(p) AndAlso _
                             System.IO.Path.GetExtension(p) = PathExtExe Then
                 'アイコンを取得
-                r = ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
+                ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
                                 System.Runtime.InteropServices.Marshal.SizeOf(SHFIF), _
                                 ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
                 fileIcon = Icon.FromHandle(SHFIF.hIcon)
@@ -260,7 +259,7 @@ Partial Module ModCom
             If System.IO.File.Exists(p) AndAlso _
                             System.IO.Path.GetExtension(p) = PathExtExe Then
                 'アイコンを取得
-                r = ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
+                ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
                                 System.Runtime.InteropServices.Marshal.SizeOf(SHFIF), _
                                 ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
                 fileIcon = Icon.FromHandle(SHFIF.hIcon)
@@ -303,7 +302,7 @@ Partial Module ModCom
             If System.IO.File.Exists(p) AndAlso _
                             System.IO.Path.GetExtension(p) = PathExtExe Then
                 'アイコンを取得
-                r = ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
+                ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
                                 System.Runtime.InteropServices.Marshal.SizeOf(SHFIF), _
                                 ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
                 fileIcon = Icon.FromHandle(SHFIF.hIcon)
@@ -346,7 +345,7 @@ Partial Module ModCom
             If System.IO.File.Exists(p) AndAlso _
                             System.IO.Path.GetExtension(p) = PathExtExe Then
                 'アイコンを取得
-                r = ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
+                ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
                                 System.Runtime.InteropServices.Marshal.SizeOf(SHFIF), _
                                 ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
                 fileIcon = Icon.FromHandle(SHFIF.hIcon)
@@ -389,7 +388,7 @@ Partial Module ModCom
             If System.IO.File.Exists(p) AndAlso _
                             System.IO.Path.GetExtension(p) = PathExtExe Then
                 'アイコンを取得
-                r = ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
+                ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
                                 System.Runtime.InteropServices.Marshal.SizeOf(SHFIF), _
                                 ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
                 fileIcon = Icon.FromHandle(SHFIF.hIcon)
@@ -433,7 +432,7 @@ Partial Module ModCom
             If System.IO.File.Exists(p) AndAlso _
                             System.IO.Path.GetExtension(p) = PathExtExe Then
                 'アイコンを取得
-                r = ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
+                ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
                                 System.Runtime.InteropServices.Marshal.SizeOf(SHFIF), _
                                 ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
                 fileIcon = Icon.FromHandle(SHFIF.hIcon)
@@ -476,7 +475,7 @@ Partial Module ModCom
             If System.IO.File.Exists(p) AndAlso _
                             System.IO.Path.GetExtension(p) = PathExtExe Then
                 'アイコンを取得
-                r = ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
+                ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
                                 System.Runtime.InteropServices.Marshal.SizeOf(SHFIF), _
                                 ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
                 fileIcon = Icon.FromHandle(SHFIF.hIcon)
@@ -521,7 +520,7 @@ Partial Module ModCom
             If System.IO.File.Exists(p) AndAlso _
                             System.IO.Path.GetExtension(p) = PathExtExe Then
                 'アイコンを取得
-                r = ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
+                ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
                                 System.Runtime.InteropServices.Marshal.SizeOf(SHFIF), _
                                 ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
                 fileIcon = Icon.FromHandle(SHFIF.hIcon)
@@ -556,7 +555,7 @@ Partial Module ModCom
             If System.IO.File.Exists(p) AndAlso _
                             System.IO.Path.GetExtension(p) = PathExtExe Then
                 'アイコンを取得
-                r = ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
+                ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
                                 System.Runtime.InteropServices.Marshal.SizeOf(SHFIF), _
                                 ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
                 fileIcon = Icon.FromHandle(SHFIF.hIcon)
@@ -752,7 +751,7 @@ Partial Module ModCom
             If System.IO.File.Exists(p) AndAlso _
                             System.IO.Path.GetExtension(p) = PathExtExe Then
                 'アイコンを取得
-                r = ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
+                ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
                                 System.Runtime.InteropServices.Marshal.SizeOf(SHFIF), _
                                 ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
                 fileIcon = Icon.FromHandle(SHFIF.hIcon)
@@ -803,7 +802,7 @@ Partial Module ModCom
             If System.IO.File.Exists(p) AndAlso _
                             System.IO.Path.GetExtension(p) = PathExtExe Then
                 'アイコンを取得
-                r = ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
+                ClsAPI.SHGetFileInfo(p, 0, SHFIF, _
                                 System.Runtime.InteropServices.Marshal.SizeOf(SHFIF), _
                                 ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
                 fileIcon = Icon.FromHandle(SHFIF.hIcon)

@@ -593,7 +593,6 @@ Partial Module ModCom
         End If
 
         Dim openFlag As Boolean
-        Dim fd As New OpenFileDialog()
 
         Dim saveBfrOpen As Boolean
         saveBfrOpen = ProcSaveBeforeOpen()
@@ -673,7 +672,6 @@ Partial Module ModCom
     Public Function ProcSaveBeforeOpen()
         Dim saveBfrOpenFlag As Boolean = False
         Dim saveOpenFlag = False
-        Dim sf As New SaveFileDialog
         Dim path = BMLFilePath
 
         If EditBMLsCount > 0 AndAlso BMLs.Count > 0 Then
@@ -701,7 +699,6 @@ Partial Module ModCom
 
     Public Sub ProcSaveFile()
         Dim path = BMLFilePath
-        Dim sf As New SaveFileDialog
         Dim saveSaveAndSaveAs As Boolean
 
         ' With no bookmarks loaded, saving does nothing.

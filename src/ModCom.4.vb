@@ -127,11 +127,7 @@ Partial Module ModCom
     Public Function GetTreeNodeMarkerPosition(ByVal dstNode As TreeNode, ByVal clientPoint As Point)
         Dim rectDstNode As Rectangle = dstNode.Bounds
 
-        Dim retData As Object
-
-        retData = GetTreeNodeMarkerPosition2(rectDstNode.Height, clientPoint.Y - rectDstNode.Top, CType(IsFolderNode(dstNode), Boolean))
-
-        Return retData
+        Return GetTreeNodeMarkerPosition2(rectDstNode.Height, clientPoint.Y - rectDstNode.Top, CType(IsFolderNode(dstNode), Boolean))
     End Function
     ''' <summary>
     ''' Folders split the row into quarters so the middle half drops into the folder; bookmarks
@@ -145,8 +141,8 @@ Partial Module ModCom
 
         If isFolder = True Then
             'フォルダの時
-            lim1 = CType(height / 4, Double)
-            lim2 = CType(height * 3 / 4, Double)
+            lim1 = height / 4
+            lim2 = height * 3 / 4
             If y < lim1 Then
                 Return TreeNodeMarkerPosition.Upper
             ElseIf y < lim2 Then
@@ -156,7 +152,7 @@ Partial Module ModCom
             End If
         Else
             'ブックマークの時
-            lim1 = CType(height / 2, Double)
+            lim1 = height / 2
             If y < lim1 Then
                 Return TreeNodeMarkerPosition.Upper
             Else
@@ -167,9 +163,9 @@ Partial Module ModCom
 
     'ListViewItemの上下を判定する（フォルダならLVItemMarkerPosition.Selfも返す）
     Public Function GetLVItemMarkerPosition(ByVal dstItem As ListViewItem, ByVal clientPoint As Point)
-        Dim rectDstNode As Rectangle = dstItem.Bounds
+        Dim rectDstItem As Rectangle = dstItem.Bounds
 
-        Return GetLVItemMarkerPosition2(rectDstNode.Height, clientPoint.Y - rectDstNode.Top, CType(IsFolderItemForLV(dstItem), Boolean))
+        Return GetLVItemMarkerPosition2(rectDstItem.Height, clientPoint.Y - rectDstItem.Top, CType(IsFolderItemForLV(dstItem), Boolean))
     End Function
     ''' <summary>
     ''' Uses the same zones as GetTreeNodeMarkerPosition2 but returns LVItemMarkerPosition values.
@@ -180,8 +176,8 @@ Partial Module ModCom
 
         If isFolder Then
             'フォルダの時
-            lim1 = CType(height / 4, Double)
-            lim2 = CType(height * 3 / 4, Double)
+            lim1 = height / 4
+            lim2 = height * 3 / 4
             If y < lim1 Then
                 Return LVItemMarkerPosition.Upper
             ElseIf y < lim2 Then
@@ -191,7 +187,7 @@ Partial Module ModCom
             End If
         Else
             'ブックマークの時
-            lim1 = CType(height / 2, Double)
+            lim1 = height / 2
             If y < lim1 Then
                 Return LVItemMarkerPosition.Upper
             Else
@@ -259,17 +255,12 @@ Partial Module ModCom
     Public Function GetIndexOfBMLOrderForAddData(ByVal node As TreeNode)
         Dim ret As Integer
         Dim nextNode As TreeNode
-        Dim s, e As Double
-        s = 0
-        e = 0
-        s = Now.Subtract(CDate("1970/01/01 00:00:00")).TotalSeconds
         nextNode = CType(GetNextNode(node), TreeNode)
         If nextNode Is Nothing Then
             ret = BMLOrder.Count
         Else
             ret = BMLOrder.IndexOf(CType(nextNode.Name, Integer))
         End If
-        e = Now.Subtract(CDate("1970/01/01 00:00:00")).TotalSeconds
         Return ret
     End Function
 
@@ -279,12 +270,6 @@ Partial Module ModCom
         Dim ret As Integer
         Dim idx As Integer
         Dim kindStr As String
-
-        Dim s, e As Double
-        s = 0
-        e = 0
-
-        s = Now.Subtract(CDate("1970/01/01 00:00:00")).TotalSeconds
 
         'ブックマーク場所を取得
         idx = BMLOrder.IndexOf(num)
@@ -303,13 +288,13 @@ Partial Module ModCom
             ' Count is returned.
             If kindStr = "D" Then
                 'フォルダ内にいるか判定
-                Dim al1 As New ArrayList
-                GetAllParentNums(al1, num)
+                Dim parentNums As New ArrayList
+                GetAllParentNums(parentNums, num)
                 Dim parentNum As Integer
                 For i = idx + 1 To BMLOrder.Count - 1
                     Bml1 = CType(BMLs(BMLOrder(i)), BookmarkList)
                     parentNum = Bml1.Parent
-                    If al1.IndexOf(parentNum) >= 0 Then
+                    If parentNums.IndexOf(parentNum) >= 0 Then
                         ret = i
                         Exit For
                     End If
@@ -320,8 +305,6 @@ Partial Module ModCom
             End If
             If ret = -1 Then ret = BMLOrder.Count
         End If
-
-        e = Now.Subtract(CDate("1970/01/01 00:00:00")).TotalSeconds
 
         Return ret
     End Function
@@ -414,67 +397,34 @@ Partial Module ModCom
     'データの移動＆BMLsとBMLOrderの再構築
     Public Sub ProcMoveAndRebuildBMLData(ByVal numbers As Integer(), ByVal dstNumInt As Integer, ByVal dstFlag As Integer, ByVal dstParent As Integer, ByVal ctrlFlag As String)
         Dim moveBMLOrder As ArrayList
-        Dim moveBMLs, newBMLs As Hashtable
-        Dim idx1, newPIdx, selPIdx As Integer
+        Dim moveBMLs As Hashtable
+        Dim idx1, newParentNum, selNodeNum As Integer
 
         Dim bml1 As BookmarkList
 
-        Dim s1, e1 As Double
-        Dim s2, e2 As Double
-        Dim s3, e3 As Double
-
-        Dim s4, e4 As Double
-        Dim s5, e5 As Double
-
-        Dim s6, e6 As Double
-
-        Dim s7, e7 As Double
-
-        Dim s8, e8 As Double
-
-        s1 = 0
-        e1 = 0
-        s2 = 0
-        e2 = 0
-        s3 = 0
-        e3 = 0
-        s4 = 0
-        e4 = 0
-        s5 = 0
-        e5 = 0
-        s6 = 0
-        e6 = 0
-        s7 = 0
-        e7 = 0
-        s8 = 0
-        e8 = 0
-
-
         'ドロップ先（Dst）とドロップするノードのチェック
-        s1 = Now.Subtract(CDate("1970/01/01 00:00:00")).TotalSeconds
-        newBMLs = New Hashtable
         moveBMLOrder = New ArrayList
         moveBMLs = New Hashtable
 
         'ブックマークリストの効率化改善
         If dstFlag = 1 Then
-            newPIdx = dstNumInt
+            newParentNum = dstNumInt
         ElseIf dstFlag = 2 Then
             If ctrlFlag = "TV" AndAlso dstParent = -1 Then
-                newPIdx = 0
+                newParentNum = 0
             Else
-                newPIdx = dstParent
+                newParentNum = dstParent
             End If
         Else
             If ctrlFlag = "TV" AndAlso dstParent = -1 Then
-                newPIdx = 0
+                newParentNum = 0
             Else
-                newPIdx = dstParent
+                newParentNum = dstParent
             End If
         End If
 
         'moveBMLOrderにすべて移動するノードの情報を集める
-        GetSubItem(moveBMLs, moveBMLOrder, numbers, newPIdx)
+        GetSubItem(moveBMLs, moveBMLOrder, numbers, newParentNum)
 
         ' BMLOrderから移動元ノード削除
         For i = 0 To moveBMLOrder.Count - 1
@@ -503,8 +453,6 @@ Partial Module ModCom
         Next
 
         'Hashtableの更新
-        Dim js As Integer
-        Dim delFlag As Integer
         ' Writes the collected entries back into BMLs, so the changed Parent values are what BMLs
         ' holds for the moved items.
         For i = 0 To moveBMLOrder.Count - 1
@@ -523,18 +471,16 @@ Partial Module ModCom
         ' folder is selected.
         If ctrlFlag = "TV" Then
             If bml1.Kind = "D" Then
-                selPIdx = numbers(0)
+                selNodeNum = numbers(0)
             Else
-                selPIdx = newPIdx
+                selNodeNum = newParentNum
             End If
         Else
-            selPIdx = newPIdx
+            selNodeNum = newParentNum
         End If
 
-        s4 = Now.Subtract(CDate("1970/01/01 00:00:00")).TotalSeconds
-
         'ノード選択表示とBMLファイル書込み
-        ShowTreeViewSelNode(selPIdx)
+        ShowTreeViewSelNode(selNodeNum)
 
         ProcAddEditBMLsCount()
 
@@ -716,7 +662,6 @@ Partial Module ModCom
     ' メイン処理：削除
     Public Sub ProcDeleteItem(ByVal numbers As Integer())
         Dim delBMLOrder As New ArrayList
-        Dim moveBMLs As New Hashtable
 
         GetSubItemForDeleteItem(delBMLOrder, numbers)
 

@@ -521,8 +521,6 @@ Partial Module ModCom
         Dim p As Point = tv.PointToClient(New Point(e.X, e.Y))
         '座標位置直下のノード情報を取得する
         Dim destNode As TreeNode = tv.GetNodeAt(p)
-        '整理ブックマークリストビュー
-        Dim lv As ListView = Form1.ListView1
         'リストビュー選択項目数
         Dim iCnt As Integer = Form1.ListView1.SelectedItems.Count
         'リストビュー選択項目
@@ -585,16 +583,12 @@ Partial Module ModCom
         End If
 
         Dim el As BookmarkList
-        Dim pro As New frmLVProperty
 
         ' ■選択されているレコードの種類の取得
         Dim selKey As String = Form1.ListView1.SelectedItems(0).SubItems(3).Text
 
         ' ■永続化データ取得
         el = CType(BMLs(CInt(selKey)), BookmarkList)
-
-        ' ■永続化データより種類Type情報取得
-        Dim chkKind As String = el.Kind
 
         ' Clipboard.SetText throws on a null or empty string, so an empty title leaves the
         ' clipboard as it was.
@@ -621,7 +615,6 @@ Partial Module ModCom
         End If
 
         Dim el As BookmarkList
-        Dim pro As New frmLVProperty
 
         ' ■選択されているレコードの種類の取得
         Dim selKey As String = Form1.ListView1.SelectedItems(0).SubItems(3).Text
@@ -954,16 +947,12 @@ Partial Module ModCom
         End If
 
         Dim el As BookmarkList
-        Dim pro As New frmLVProperty
 
         ' ■選択されているレコードの種類の取得
         Dim selKey As String = Form1.TreeView1.SelectedNode.Name ' NameプロパティにはIDをセット
 
         ' ■永続化データ取得
         el = CType(BMLs(CInt(selKey)), BookmarkList)
-
-        ' ■永続化データより種類Type情報取得
-        Dim chkKind As String = el.Kind
 
         Dim title As String = el.Title
 
@@ -1129,7 +1118,6 @@ Partial Module ModCom
         Dim fileProductName As String = fvi.ProductName
         Dim fileInternalName As String = fvi.InternalName
         productMajVer = fvi.ProductMajorPart
-        Dim procMinVer As Integer = fvi.ProductMinorPart
 
         If Not String.IsNullOrEmpty(productName) AndAlso Not String.IsNullOrEmpty(internalName) Then
             If fileProductName = productName AndAlso fileInternalName = internalName Then

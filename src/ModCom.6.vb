@@ -12,8 +12,6 @@ Partial Module ModCom
     Public Sub GetSiteURL(ByVal ddeName As String, ByRef url As String)
         Dim Data() As Byte
         Dim result As UInteger
-        Dim ret As Boolean
-        Dim siteURLuni As String
         Dim shift_jisUrl As String
         Dim pattern As String
         Dim m As Match
@@ -50,15 +48,12 @@ Partial Module ModCom
         End If
         ReDim Data(32677)
         ClsAPI.DdeGetData(ClsAPI.hDDEData, Data, 32677, 0)
-        Dim reData As String
-        reData = System.Text.Encoding.UTF8.GetString(Data)
-        siteURLuni = System.Text.Encoding.GetEncoding("UTF-8").GetString(Data)
         ' The address parsed below is taken from the Shift_JIS decoding of the reply.
         shift_jisUrl = System.Text.Encoding.GetEncoding("Shift_JIS").GetString(Data)
         ClsAPI.DdeFreeDataHandle(ClsAPI.hDDEData)
         ClsAPI.DdeDisconnect(ClsAPI.m_hConv)
 
-        ret = ClsAPI.DdeUninitialize(ClsAPI.m_dwDDEInstance)
+        ClsAPI.DdeUninitialize(ClsAPI.m_dwDDEInstance)
 
         ' The reply is a comma-separated record whose first field is the quoted address. If it
         ' does not start with a quote, the match fails, group 1 is empty and url becomes an empty
@@ -166,7 +161,6 @@ Partial Module ModCom
     Public Sub ActiveBrowser(ddeName As String)
         Dim Data() As Byte
         Dim result As UInteger
-        Dim ret As Boolean
 
         Call ClsAPI.InitializeValue()
 
@@ -196,12 +190,11 @@ Partial Module ModCom
 
         ClsAPI.DdeFreeDataHandle(ClsAPI.hDDEData)
         ClsAPI.DdeDisconnect(ClsAPI.m_hConv)
-        ret = ClsAPI.DdeUninitialize(ClsAPI.m_dwDDEInstance)
+        ClsAPI.DdeUninitialize(ClsAPI.m_dwDDEInstance)
     End Sub
 
     Public Function OpenSiteURL(ByVal ddeName As String, ByVal url As String)
         Dim result As UInteger
-        Dim ret As Boolean
 
         Call ClsAPI.InitializeValue()
 
@@ -224,7 +217,7 @@ Partial Module ModCom
         ClsAPI.DdeFreeStringHandle(ClsAPI.m_dwDDEInstance, ClsAPI.m_hszParam)
         ClsAPI.DdeFreeDataHandle(ClsAPI.hDDEData)
         ClsAPI.DdeDisconnect(ClsAPI.m_hConv)
-        ret = ClsAPI.DdeUninitialize(ClsAPI.m_dwDDEInstance)
+        ClsAPI.DdeUninitialize(ClsAPI.m_dwDDEInstance)
         ' True means only that the conversation was set up. The transaction result is not checked.
         Return True
     End Function

@@ -25,15 +25,12 @@ Partial Module ModCom
 
                 bml = DirectCast(BMLs(BMLOrder(i)), BookmarkList)
                 Dim num As String = bml.Number
-                Dim kind As String = bml.Kind
                 Dim parNum As String = bml.Parent
                 Dim title As String = bml.Title
-                Dim url As String = bml.URL
 
                 If bml.Kind = "D" Then
                     ' Removes the characters that Windows forbids in file and folder names.
                     title = Regex.Replace(title, "[\\/:\*\?""<>\|]", "")
-                    path = folderHshTbl(parNum) & title & "\"
                     ' If the folder already exists, a "コピー (n) ～ " prefix is added, so two folders
                     ' with the same title under one parent stay separate.
                     path = ChkSameFolderPath(folderHshTbl(parNum), title)
@@ -50,15 +47,12 @@ Partial Module ModCom
             For i = 0 To BMLOrder.Count - 1
 
                 bml = DirectCast(BMLs(BMLOrder(i)), BookmarkList)
-                Dim num As String = bml.Number
-                Dim kind As String = bml.Kind
                 Dim parNum As String = bml.Parent
                 Dim title As String = bml.Title
                 Dim url As String = bml.URL
 
                 If bml.Kind <> "D" Then
                     title = Regex.Replace(title, "[\\/:\*\?""<>\|]", "")
-                    path = folderHshTbl(parNum) & title & ".url"
                     path = ChkSameFilePath(folderHshTbl(parNum), title & ".url")
                     ' A .url favorite is an INI file whose address sits under the
                     ' [InternetShortcut] section as the URL key.

@@ -17,14 +17,10 @@ Module ModFirefox
 
 #Region "バージョンチェック"
     Private Function ChkBrowserVerFirefox(ByVal fileName As String, ByRef productMajVer As Integer)
-        Dim blnRes As Boolean
-
         'バージョンチェック
         Dim productName As String = ""
         Dim internalName As String = "Firefox"
-        blnRes = ChkBrowserVersion(fileName, productName, internalName, productMajVer)
-
-        Return blnRes
+        Return ChkBrowserVersion(fileName, productName, internalName, productMajVer)
     End Function
 #End Region
 
@@ -62,13 +58,13 @@ Module ModFirefox
             Else
                 If Form1.chkBoxNewTab.Checked Then
                     'フォーカスを移動
-                    Dim res As Long = SetForegroundWindow(hWnd)
+                    SetForegroundWindow(hWnd)
                     ' The -new-tab switch asks Firefox to open the address in a new tab.
                     Dim openUrl As String = "-new-tab " & url
                     System.Diagnostics.Process.Start(prgFile, openUrl)
                 Else
                     'フォーカスを移動
-                    Dim res As Long = SetForegroundWindow(hWnd)
+                    SetForegroundWindow(hWnd)
                     OpenSiteURL(ddeName, url)
                 End If
 

@@ -2,14 +2,10 @@ Module ModHide
 
 #Region "バージョンチェック"
     Private Function ChkBrowserVerHide(ByVal fileName As String, ByRef productMajVer As Integer)
-        Dim blnRes As Boolean
-
         'バージョンチェック
         Dim productName As String = ""
         Dim internalName As String = "Hidemaru"
-        blnRes = ChkBrowserVersion(fileName, productName, internalName, productMajVer)
-
-        Return blnRes
+        Return ChkBrowserVersion(fileName, productName, internalName, productMajVer)
     End Function
 #End Region
 

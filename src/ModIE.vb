@@ -63,13 +63,13 @@ Module ModIE
                     'タブモードは―タブ新規で開く
                     If majorVersion <= 6 Then
                         'フォーカスを移動
-                        Dim res As Long = SetForegroundWindow(hWnd)
+                        SetForegroundWindow(hWnd)
                         ' Version 6 and earlier: the address goes to a new process rather than a
                         ' new tab.
                         System.Diagnostics.Process.Start(prgFile, url)
                     Else
                         'フォーカスを移動
-                        Dim res As Long = SetForegroundWindow(hWnd)
+                        SetForegroundWindow(hWnd)
                         ' Queued input is cleared and there is a 100 ms wait before Ctrl+T is
                         ' sent. The 1 s wait gives the new tab time to open before the address is
                         ' sent.
@@ -80,7 +80,7 @@ Module ModIE
                     End If
                 Else
                     'フォーカスを移動
-                    Dim res As Long = SetForegroundWindow(hWnd)
+                    SetForegroundWindow(hWnd)
                     OpenSiteURL(browser, url)
                 End If
             End If

@@ -2,14 +2,10 @@ Module ModIETest
 
 #Region "バージョンチェック"
     Private Function ChkBrowserVerIETest(ByVal fileName As String, ByRef productMajVer As Integer)
-        Dim blnRes As Boolean
-
         'バージョンチェック
         Dim productName As String = "IETester"
         Dim internalName As String = "IETester.exe"
-        blnRes = ChkBrowserVersion(fileName, productName, internalName, productMajVer)
-
-        Return blnRes
+        Return ChkBrowserVersion(fileName, productName, internalName, productMajVer)
     End Function
 #End Region
 

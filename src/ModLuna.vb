@@ -37,7 +37,6 @@ Module ModLuna
         Dim LunaHwnd As IntPtr
         Dim Number As Integer
         Dim Kind, URL, Title As String
-        Dim ret As Long
 
         Number = bml.Number
         Kind = bml.Kind
@@ -67,10 +66,10 @@ Module ModLuna
                 ' Both branches bring the window forward first. Only the unchecked branch hands
                 ' the URL over by DDE.
                 If Form1.chkBoxNewTab.Checked Then
-                    ret = ClsAPI.SetForegroundWindow(LunaHwnd)
+                    ClsAPI.SetForegroundWindow(LunaHwnd)
                     System.Diagnostics.Process.Start(PrgFile, URL)
                 Else
-                    ret = ClsAPI.SetForegroundWindow(LunaHwnd)
+                    ClsAPI.SetForegroundWindow(LunaHwnd)
                     OpenSiteURL(ddeName, URL)
                 End If
             End If

@@ -10,11 +10,9 @@ Module ModNS4
     Public TitlePatternNS4 As String = "^(.+) \- " & DefaultTitleNS4 & "$"
 
     Private Function ChkBrowserVerNS4(ByVal fileName As String, ByRef productMajVer As Integer)
-        Dim ChkVer As Boolean
         Dim productName As String = "NETSCAPE"
         Dim internalName As String = "NETSCAPE"
-        ChkVer = ChkBrowserVersion(fileName, productName, internalName, productMajVer)
-        Return ChkVer
+        Return ChkBrowserVersion(fileName, productName, internalName, productMajVer)
     End Function
 
 

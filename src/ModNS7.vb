@@ -13,11 +13,9 @@ Module ModNS7
     Public TitlePatternNS7 As String = "^(.+) \- " & DefaultTitleNS7 & "$"
 
     Private Function ChkBrowserVerNS7(ByVal fileName As String, ByRef productMajVer As Integer)
-        Dim ChkVer As Boolean
         Dim productName As String = "Mozilla"
         Dim internalName As String = "apprunner"
-        ChkVer = ChkBrowserVersion(fileName, productName, internalName, productMajVer)
-        Return ChkVer
+        Return ChkBrowserVersion(fileName, productName, internalName, productMajVer)
     End Function
 
     ' Netscape 7を開く //////////////////////////////////////////////////
@@ -27,7 +25,6 @@ Module ModNS7
         Dim NS7Hwnd As IntPtr
         Dim Number As Integer
         Dim Kind, URL, Title As String
-        Dim ret As Long
 
         Number = bml.Number
         Kind = bml.Kind
@@ -59,7 +56,7 @@ Module ModNS7
                 ' focus, the key press and the DDE request, and nothing checks that a tab was
                 ' opened.
                 If Form1.chkBoxNewTab.Checked Then
-                    ret = ClsAPI.SetForegroundWindow(NS7Hwnd)
+                    ClsAPI.SetForegroundWindow(NS7Hwnd)
                     PkMsg(NS7Hwnd)
                     Thread.Sleep(100)
                     Dim keys() As SendKeys.wVk = {SendKeys.wVk.VK_CONTROL, SendKeys.wVk.VK_T}
@@ -67,7 +64,7 @@ Module ModNS7
                     Thread.Sleep(1000)
                     OpenSiteURL(ddeName, URL)
                 Else
-                    ret = ClsAPI.SetForegroundWindow(NS7Hwnd)
+                    ClsAPI.SetForegroundWindow(NS7Hwnd)
                     OpenSiteURL(ddeName, URL)
                 End If
             End If

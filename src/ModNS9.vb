@@ -12,11 +12,9 @@ Module ModNS9
     Public TitlePatternNS9 As String = "^(.+) \- " & DefaultTitleNS9 & "$"
 
     Private Function ChkBrowserVerNS9(ByVal fileName As String, ByRef productMajVer As Integer)
-        Dim ChkVer As Boolean
         Dim productName As String = "Navigator"
         Dim internalName As String = "Navigator"
-        ChkVer = ChkBrowserVersion(fileName, productName, internalName, productMajVer)
-        Return ChkVer
+        Return ChkBrowserVersion(fileName, productName, internalName, productMajVer)
     End Function
 
     ' Netscape Navigator 9を開く //////////////////////////////////////////////////
@@ -26,7 +24,6 @@ Module ModNS9
         Dim NS9Hwnd As IntPtr
         Dim Number As Integer
         Dim Kind, URL, Title As String
-        Dim ret As Long
 
         Number = bml.Number
         Kind = bml.Kind
@@ -58,7 +55,7 @@ Module ModNS9
                 ' focus, the key press and the DDE request, and nothing checks that a tab was
                 ' opened.
                 If Form1.chkBoxNewTab.Checked Then
-                    ret = ClsAPI.SetForegroundWindow(NS9Hwnd)
+                    ClsAPI.SetForegroundWindow(NS9Hwnd)
                     PkMsg(NS9Hwnd)
                     Thread.Sleep(100)
                     Dim keys() As SendKeys.wVk = {SendKeys.wVk.VK_CONTROL, SendKeys.wVk.VK_T}
@@ -66,7 +63,7 @@ Module ModNS9
                     Thread.Sleep(1000)
                     OpenSiteURL(ddeName, URL)
                 Else
-                    ret = ClsAPI.SetForegroundWindow(NS9Hwnd)
+                    ClsAPI.SetForegroundWindow(NS9Hwnd)
                     OpenSiteURL(ddeName, URL)
                 End If
             End If

@@ -52,14 +52,11 @@ Module ModOpera
     Private Function ChkBrowserVerOpera(ByVal fileName As String, ByRef productMajVer As Integer)
 
         'Operaのバージョンチェックと、その時のブラウザ名を返し、バージョンチェックをする
-        Dim ret As Boolean
         Dim productName As String = ""
         Dim browserName As String = "Opera"
 
         ''Operaのバージョンチェック
-        ret = ChkBrowserVersion(fileName, productName, browserName, productMajVer)
-
-        Return ret
+        Return ChkBrowserVersion(fileName, productName, browserName, productMajVer)
     End Function
 
     '##########################################################################################
@@ -81,7 +78,6 @@ Module ModOpera
 
         Dim ret As Boolean
         Dim hWnd As IntPtr
-        Dim result As Boolean
 
         'ブラウザのバージョンチェック
         ret = ChkBrowserVerOpera(fileName, productMajVer)
@@ -114,10 +110,10 @@ Module ModOpera
             ' address to OpenSiteURL instead of to a new process.
             If Form1.chkBoxNewTab.Checked = True Then
                 '新しいタブがチェックされている場合は、新規ブラウザ起動（url付き）
-                result = SetForegroundWindow(hWnd)
+                SetForegroundWindow(hWnd)
                 System.Diagnostics.Process.Start(fileName, url)
             Else
-                result = SetForegroundWindow(hWnd)
+                SetForegroundWindow(hWnd)
 
                 ''対象ブラウザの対象webページをアクティブにする
                 ''ただし、対象ページが複数の場合、表示非表示設定にかかわらず、

@@ -29,12 +29,10 @@ Module ModSM
     ''' filled but no branch here depends on it.
     ''' </summary>
     Private Function ChkBrowserVerSM(ByVal fileName As String, ByRef productMajVer As Integer) As Object
-        Dim result As Boolean
         Dim internalName As String
         Dim productName As String = ""
         internalName = "SeaMonkey"
-        result = CBool(ChkBrowserVersion(fileName, productName, internalName, productMajVer))
-        Return result
+        Return ChkBrowserVersion(fileName, productName, internalName, productMajVer)
     End Function
 #End Region
 
@@ -77,7 +75,7 @@ OpenBrowser:
         ElseIf Form1.chkBoxNewTab.Checked Then
             ' The window is raised first so the Ctrl+T keys reach SeaMonkey. The 1000 ms pause
             ' lets the new tab open before OpenSiteURL enters the address.
-            Dim result As Long = SetForegroundWindow(hWnd_SM)
+            SetForegroundWindow(hWnd_SM)
 
             PkMsg(hWnd_SM)
             'ブラウザの起動を待つ！！！！
@@ -89,7 +87,7 @@ OpenBrowser:
             OpenSiteURL(browserName, bURL)
 
         Else
-            Dim result As Long = SetForegroundWindow(hWnd_SM)
+            SetForegroundWindow(hWnd_SM)
 
             OpenSiteURL(browserName, bURL)
 

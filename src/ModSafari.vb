@@ -63,14 +63,11 @@ Module ModSafari
     Private Function ChkBrowserVerSafari(ByVal fileName As String, ByRef productMajVer As Integer)
 
         'Safariのバージョンチェックと、その時のブラウザ名を返し、バージョンチェックをする
-        Dim ret As Boolean
         Dim productName As String = "Safari"
         Dim browserName As String = "Safari"
 
         ''Safariのバージョンチェック
-        ret = ChkBrowserVersion(fileName, productName, browserName, productMajVer)
-
-        Return ret
+        Return ChkBrowserVersion(fileName, productName, browserName, productMajVer)
 
     End Function
 
@@ -94,7 +91,6 @@ Module ModSafari
 
         Dim ret As Boolean
         Dim hWnd As IntPtr
-        Dim result As Long
 
 
         'ブラウザのバージョンチェック
@@ -125,10 +121,10 @@ Module ModSafari
         Else
             If Form1.chkBoxNewTab.Checked = True Then
                 '新しいタブがチェックされている場合は、新規ブラウザ起動（url付き）
-                result = SetForegroundWindow(hWnd)
+                SetForegroundWindow(hWnd)
                 System.Diagnostics.Process.Start(fileName, url)
             Else
-                result = SetForegroundWindow(hWnd)
+                SetForegroundWindow(hWnd)
                 System.Diagnostics.Process.Start(fileName, url)
 
             End If
@@ -151,7 +147,6 @@ Module ModSafari
     Public Sub GetSafari()
 
         Dim title, url, tmpURL As String
-        Dim Flg As Long
 
         'パラメータ設定
         Dim fileName As String = OptPrgFile("Safari")
@@ -187,7 +182,7 @@ Module ModSafari
         End If
 
         '対象アプリをアクティブにする
-        Flg = SetForegroundWindow(hWnd)
+        SetForegroundWindow(hWnd)
         PkMsg(hWnd)
 
         Thread.Sleep(100)
@@ -238,8 +233,8 @@ Module ModSafari
         For Each chwnd_s As EnumerateWnd In tmpEnumerateChildWnds
 
             '最初に見つかった該当のクラスのウィンドウを取得する
-            If chwnd_s.className.ToString = ChildClassNameSafariA OrElse _
-                chwnd_s.className.ToString = ChildClassNameSafariB Then
+            If chwnd_s.className = ChildClassNameSafariA OrElse _
+                chwnd_s.className = ChildClassNameSafariB Then
 
                 chWnd = chwnd_s.hWnd
 

@@ -37,12 +37,10 @@ Module ModSleipnir
     ''' filled for the version switch. The Boolean comes back as Object, so callers apply CBool.
     ''' </summary>
     Private Function ChkBrowserVerSleipnir(ByVal fileName As String, ByRef productMajVer As Integer) As Object
-        Dim result As Boolean
         Dim internalName As String
         Dim productName As String = "Sleipnir"
         internalName = ""
-        result = CBool(ChkBrowserVersion(fileName, productName, internalName, productMajVer))
-        Return result
+        Return ChkBrowserVersion(fileName, productName, internalName, productMajVer)
     End Function
 #End Region
 
@@ -107,10 +105,10 @@ OpenBrowser:
                 '新しいタブにアドレスを開く場合
                 If Form1.chkBoxNewTab.Checked Then
                     ' The running window is raised before the program is started with the address.
-                    Dim result As Long = SetForegroundWindow(hWnd_Sleipnir)
+                    SetForegroundWindow(hWnd_Sleipnir)
                     System.Diagnostics.Process.Start(PrgFile, bURL)
                 Else '"新しいタブにアドレスを開く"のチェックが無い場合
-                    Dim result As Long = SetForegroundWindow(hWnd_Sleipnir)
+                    SetForegroundWindow(hWnd_Sleipnir)
                     System.Diagnostics.Process.Start(PrgFile, bURL)
 
                 End If 'If Form1.chkBoxNewTab.Checked Then
@@ -136,10 +134,10 @@ OpenBrowser:
             Else
                 '新しいタブにアドレスを開く場合
                 If Form1.chkBoxNewTab.Checked Then
-                    Dim result As Long = SetForegroundWindow(hWnd_Sleipnir)
+                    SetForegroundWindow(hWnd_Sleipnir)
                     System.Diagnostics.Process.Start(PrgFile, bURL)
                 Else '"新しいタブにアドレスを開く"のチェックが無い場合
-                    Dim result As Long = SetForegroundWindow(hWnd_Sleipnir)
+                    SetForegroundWindow(hWnd_Sleipnir)
                     OpenSiteURL(browserName, bURL)
 
                 End If 'If Form1.chkBoxNewTab.Checked Then

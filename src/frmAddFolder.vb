@@ -18,8 +18,6 @@ Public Class frmAddFolder
 
     'フォームの作成
     Private Sub EditAddFolder()
-        Dim [oF] As Form1 = CType(Me.Owner, Form1)
-
         ' The position comes from the strings saved in FormClosing. CInt needs them to hold whole
         ' numbers.
         Location = New Point(CInt(S.GSWin.Item("left")), CInt(S.GSWin.Item("top")))

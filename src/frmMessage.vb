@@ -7,8 +7,6 @@ Public Class frmMessage
 
     Private Sub EditMessage()
 
-        Dim f As Form1 = CType(Me.Owner, Form1)
-
         '位置決定
         Me.Location = New System.Drawing.Point(CInt(GSWin.Item("left")), CInt(GSWin.Item("top")))
 

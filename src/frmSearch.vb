@@ -32,7 +32,6 @@ Public Class frmSearch
 
         Dim prgFileName As String
         Dim prgFileIcon As Icon
-        Dim resultAPI As IntPtr
         Dim shinf As New ClsAPI.SHFILEINFO
 
 
@@ -43,7 +42,7 @@ Public Class frmSearch
         If System.IO.File.Exists(prgFileName) Then
             ' SHGFI_ICON with SHGFI_SMALLICON asks for the small icon handle in shinf.hIcon. The
             ' same shinf structure is reused by every block below.
-            resultAPI = ClsAPI.SHGetFileInfo(prgFileName, 0, shinf, _
+            ClsAPI.SHGetFileInfo(prgFileName, 0, shinf, _
             System.Runtime.InteropServices.Marshal.SizeOf(shinf), _
             ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
             prgFileIcon = System.Drawing.Icon.FromHandle(shinf.hIcon)
@@ -59,7 +58,7 @@ Public Class frmSearch
         ' Firefox の場合
         prgFileName = OptPrgFile("Firefox")
         If System.IO.File.Exists(prgFileName) Then
-            resultAPI = ClsAPI.SHGetFileInfo(prgFileName, 0, shinf, _
+            ClsAPI.SHGetFileInfo(prgFileName, 0, shinf, _
             System.Runtime.InteropServices.Marshal.SizeOf(shinf), _
             ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
             prgFileIcon = System.Drawing.Icon.FromHandle(shinf.hIcon)
@@ -75,7 +74,7 @@ Public Class frmSearch
         ' NS9 の場合
         prgFileName = OptPrgFile("NS9")
         If System.IO.File.Exists(prgFileName) Then
-            resultAPI = ClsAPI.SHGetFileInfo(prgFileName, 0, shinf, _
+            ClsAPI.SHGetFileInfo(prgFileName, 0, shinf, _
             System.Runtime.InteropServices.Marshal.SizeOf(shinf), _
             ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
             prgFileIcon = System.Drawing.Icon.FromHandle(shinf.hIcon)
@@ -91,7 +90,7 @@ Public Class frmSearch
         'NS7 の場合
         prgFileName = OptPrgFile("NS7")
         If System.IO.File.Exists(prgFileName) Then
-            resultAPI = ClsAPI.SHGetFileInfo(prgFileName, 0, shinf, _
+            ClsAPI.SHGetFileInfo(prgFileName, 0, shinf, _
             System.Runtime.InteropServices.Marshal.SizeOf(shinf), _
             ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
             prgFileIcon = System.Drawing.Icon.FromHandle(shinf.hIcon)
@@ -107,7 +106,7 @@ Public Class frmSearch
         'NS4 の場合
         prgFileName = OptPrgFile("NS4")
         If System.IO.File.Exists(prgFileName) Then
-            resultAPI = ClsAPI.SHGetFileInfo(prgFileName, 0, shinf, _
+            ClsAPI.SHGetFileInfo(prgFileName, 0, shinf, _
             System.Runtime.InteropServices.Marshal.SizeOf(shinf), _
             ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
             prgFileIcon = System.Drawing.Icon.FromHandle(shinf.hIcon)
@@ -123,7 +122,7 @@ Public Class frmSearch
         'Opera の場合
         prgFileName = OptPrgFile("Opera")
         If System.IO.File.Exists(prgFileName) Then
-            resultAPI = ClsAPI.SHGetFileInfo(prgFileName, 0, shinf, _
+            ClsAPI.SHGetFileInfo(prgFileName, 0, shinf, _
             System.Runtime.InteropServices.Marshal.SizeOf(shinf), _
             ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
             prgFileIcon = System.Drawing.Icon.FromHandle(shinf.hIcon)
@@ -139,7 +138,7 @@ Public Class frmSearch
         'Sleipnir の場合
         prgFileName = OptPrgFile("Sleipnir")
         If System.IO.File.Exists(prgFileName) Then
-            resultAPI = ClsAPI.SHGetFileInfo(prgFileName, 0, shinf, _
+            ClsAPI.SHGetFileInfo(prgFileName, 0, shinf, _
             System.Runtime.InteropServices.Marshal.SizeOf(shinf), _
             ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
             prgFileIcon = System.Drawing.Icon.FromHandle(shinf.hIcon)
@@ -155,7 +154,7 @@ Public Class frmSearch
         'Lunascape の場合
         prgFileName = OptPrgFile("Luna")
         If System.IO.File.Exists(prgFileName) Then
-            resultAPI = ClsAPI.SHGetFileInfo(prgFileName, 0, shinf, _
+            ClsAPI.SHGetFileInfo(prgFileName, 0, shinf, _
             System.Runtime.InteropServices.Marshal.SizeOf(shinf), _
             ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
             prgFileIcon = System.Drawing.Icon.FromHandle(shinf.hIcon)
@@ -171,7 +170,7 @@ Public Class frmSearch
         'Google Chrome の場合
         prgFileName = OptPrgFile("Chrome")
         If System.IO.File.Exists(prgFileName) Then
-            resultAPI = ClsAPI.SHGetFileInfo(prgFileName, 0, shinf, _
+            ClsAPI.SHGetFileInfo(prgFileName, 0, shinf, _
             System.Runtime.InteropServices.Marshal.SizeOf(shinf), _
             ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
             prgFileIcon = System.Drawing.Icon.FromHandle(shinf.hIcon)
@@ -187,7 +186,7 @@ Public Class frmSearch
         'SM の場合
         prgFileName = OptPrgFile("SM")
         If System.IO.File.Exists(prgFileName) Then
-            resultAPI = ClsAPI.SHGetFileInfo(prgFileName, 0, shinf, _
+            ClsAPI.SHGetFileInfo(prgFileName, 0, shinf, _
             System.Runtime.InteropServices.Marshal.SizeOf(shinf), _
             ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
             prgFileIcon = System.Drawing.Icon.FromHandle(shinf.hIcon)
@@ -203,7 +202,7 @@ Public Class frmSearch
         'Safari の場合
         prgFileName = OptPrgFile("Safari")
         If System.IO.File.Exists(prgFileName) Then
-            resultAPI = ClsAPI.SHGetFileInfo(prgFileName, 0, shinf, _
+            ClsAPI.SHGetFileInfo(prgFileName, 0, shinf, _
             System.Runtime.InteropServices.Marshal.SizeOf(shinf), _
             ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
             prgFileIcon = System.Drawing.Icon.FromHandle(shinf.hIcon)
@@ -219,7 +218,7 @@ Public Class frmSearch
         'Hide の場合
         prgFileName = OptPrgFile("Hide")
         If System.IO.File.Exists(prgFileName) Then
-            resultAPI = ClsAPI.SHGetFileInfo(prgFileName, 0, shinf, _
+            ClsAPI.SHGetFileInfo(prgFileName, 0, shinf, _
             System.Runtime.InteropServices.Marshal.SizeOf(shinf), _
             ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
             prgFileIcon = System.Drawing.Icon.FromHandle(shinf.hIcon)
@@ -237,7 +236,7 @@ Public Class frmSearch
         ' One IETester executable serves all eight IETester items, so they are enabled, disabled
         ' and given icons together. Only their visibility is set per item.
         If System.IO.File.Exists(prgFileName) Then
-            resultAPI = ClsAPI.SHGetFileInfo(prgFileName, 0, shinf, _
+            ClsAPI.SHGetFileInfo(prgFileName, 0, shinf, _
             System.Runtime.InteropServices.Marshal.SizeOf(shinf), _
             ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
             prgFileIcon = System.Drawing.Icon.FromHandle(shinf.hIcon)
@@ -297,7 +296,7 @@ Public Class frmSearch
         'Any1 の場合
         prgFileName = OptPrgFile("Any1")
         If System.IO.File.Exists(prgFileName) Then
-            resultAPI = ClsAPI.SHGetFileInfo(prgFileName, 0, shinf, _
+            ClsAPI.SHGetFileInfo(prgFileName, 0, shinf, _
             System.Runtime.InteropServices.Marshal.SizeOf(shinf), _
             ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
             prgFileIcon = System.Drawing.Icon.FromHandle(shinf.hIcon)
@@ -313,7 +312,7 @@ Public Class frmSearch
         'Any2 の場合
         prgFileName = OptPrgFile("Any2")
         If System.IO.File.Exists(prgFileName) Then
-            resultAPI = ClsAPI.SHGetFileInfo(prgFileName, 0, shinf, _
+            ClsAPI.SHGetFileInfo(prgFileName, 0, shinf, _
             System.Runtime.InteropServices.Marshal.SizeOf(shinf), _
             ClsAPI.SHGFI_ICON Or ClsAPI.SHGFI_SMALLICON)
             prgFileIcon = System.Drawing.Icon.FromHandle(shinf.hIcon)

@@ -12,8 +12,6 @@ Public Class frmSettingOption
     ''' </summary>
     Private Sub EditSettingOption()
 
-        Dim o As Form1 = Me.Owner
-
         '設定位置
         Me.Location = New System.Drawing.Point(CInt(SOWin("left")), CInt(SOWin("top")))
 

@@ -130,7 +130,7 @@ Module ModCom
         Dim tmpTxt() As String
         Dim BML As New BookmarkList
         Dim num As Integer
-        Dim max_bml_number, top_number, i, parent_number As Integer
+        Dim top_number, i, parent_number As Integer
         Dim tcnt As Long
         Dim tmp_bml_order As ArrayList
         Dim tmp_bmls As Hashtable
@@ -147,7 +147,6 @@ Module ModCom
         tmp_bmls = New Hashtable()
 
         'インポートしたデータをまとめるトップフォルダを作成する
-        max_bml_number = num
         top_number = num
         BML.Number = num
         BML.Kind = "D"
@@ -171,7 +170,7 @@ Module ModCom
         parent_number = num
         num += 1
 
-        max_bml_number = ModCom.ProcImportHtmlSub(tmp_bml_order, _
+        ModCom.ProcImportHtmlSub(tmp_bml_order, _
          tmp_bmls, tmpTxt, tcnt, 0, parent_number, num)
 
         'ブックマーク一覧を表示するために
@@ -205,7 +204,6 @@ Module ModCom
       ByVal num As Integer) As Integer
         Dim i As Long
         Dim BML As New BookmarkList
-        Dim title As String
         Dim tmpStr As String
         Dim Options As String = 1
         Dim BRStart As String
@@ -214,10 +212,6 @@ Module ModCom
         Dim BRBookmark As String
         Dim BRGetTitle As String
         Dim BRGetBMTitle As String
-        Dim reBRStart As Regex
-        Dim reBREnd As Regex
-        Dim reBRFolder As Regex
-        Dim reBRBookmark As Regex
         Dim reBRGetTitle As Regex
         Dim reBRGetBMTitle As Regex
         Dim titleMatch As Match
@@ -243,7 +237,6 @@ Module ModCom
         Dim tmpModDate As String
         Dim tmpVisitDate As String
         Dim tmpURL As String
-        Dim TMatch As Match
         Dim subParent As Integer
         Dim AddDate As String
         Dim ModDate As String
@@ -251,19 +244,15 @@ Module ModCom
         Dim Addr As String
         '<DL>が見つかった時にマッチする正規表現
         BRStart = "<DL><P>"
-        reBRStart = New Regex(BRStart, Options)
 
         '</DL>が見つかった時にマッチする正規表現
         BREnd = "</DL><P>"
-        reBREnd = New Regex(BREnd, Options)
 
         'Folderを見つけた時にマッチする正規表現
         BRFolder = "<DT><H3 "
-        reBRFolder = New Regex(BRFolder, Options)
 
         'Bookmarkを見つけた時にマッチする正規表現
         BRBookmark = "<DT><A "
-        reBRBookmark = New Regex(BRBookmark, Options)
 
         'タイトルを取得する時にマッチする正規表現
         BRGetTitle = ">([^<]+)</H3>"
@@ -514,14 +503,14 @@ Module ModCom
                     Dim tmp_url() As String
                     Dim i As Integer
 
-                    split_all_datas = CType(s.Split(New Char() {vbTab}), String())
+                    split_all_datas = s.Split(New Char() {vbTab})
                     '配列で6つのデータがなかった場合は初期値を入れる
                     For i = 0 To 5
                         If i <= split_all_datas.Length - 1 Then
-                            ret(i) = CType(split_all_datas(i), String)
+                            ret(i) = split_all_datas(i)
                         Else
                             If i = 0 OrElse i = 2 Then
-                                ret(i) = CType(0, String)
+                                ret(i) = "0"
                             Else
                                 ret(i) = ""
                             End If
@@ -531,37 +520,37 @@ Module ModCom
                     If FirstLineFlag = 0 Then
                         '-> フォルダのデータに取得したデータセット
                         BML.Number = CType(ret(0), Integer)
-                        BML.Kind = CType(ret(1), String)
+                        BML.Kind = ret(1)
                         BML.Parent = CType(ret(2), Integer)
-                        BML.Title = CType(ret(3), String)
+                        BML.Title = ret(3)
                         If BML.Number <> 0 Then
                             Throw New InvalidCastException()
                         End If
                         If Not String.IsNullOrEmpty(ret(4)) Then
-                            split_datas_tmp = CType(ret(4).Split(New Char() {","}), String())
+                            split_datas_tmp = ret(4).Split(New Char() {","})
                             If Not String.IsNullOrEmpty(split_datas_tmp(0)) Then
-                                tmp_url = CType(split_datas_tmp(0).Split(New Char() {"#"}), String())
+                                tmp_url = split_datas_tmp(0).Split(New Char() {"#"})
                                 If Not String.IsNullOrEmpty(tmp_url(0)) Then
                                     '現在開かれているフォルダを取得
                                     OpenNodeNum = CType(tmp_url(0), Integer)
-                                    split_datas_tmp(0) = CType(tmp_url(1), String)
+                                    split_datas_tmp(0) = tmp_url(1)
                                 End If
                             End If
                         End If
                         BML.URL = ""
-                        tmp_comment = CType(ret(5), String)
+                        tmp_comment = ret(5)
                         tmp_comment = Regex.Replace(tmp_comment, vbNullChar, vbCrLf)
-                        BML.Comment = CType(tmp_comment, String)
+                        BML.Comment = tmp_comment
                     Else
                         '-> フォルダ以外のデータに取得したデータをセット
                         BML.Number = CType(ret(0), Integer)
-                        BML.Kind = CType(ret(1), String)
+                        BML.Kind = ret(1)
                         BML.Parent = CType(ret(2), Integer)
-                        BML.Title = CType(ret(3), String)
-                        BML.URL = CType(ret(4), String)
-                        tmp_comment = CType(ret(5), String)
+                        BML.Title = ret(3)
+                        BML.URL = ret(4)
+                        tmp_comment = ret(5)
                         tmp_comment = Regex.Replace(tmp_comment, vbNullChar, vbCrLf)
-                        BML.Comment = CType(tmp_comment, String)
+                        BML.Comment = tmp_comment
                     End If
 
                     '書き込み用配列、ハッシュにデータを入れる
