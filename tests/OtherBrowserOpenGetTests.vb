@@ -2,11 +2,11 @@ Imports System.Reflection
 Imports System.Threading
 
 ''' <summary>
-''' Browser jobs (issue 8, second half): Open and Get for Lunascape, SeaMonkey, Netscape 9/7/4,
-''' Hidemaru, IETester and the two "any program" slots, run on the user32 and browser stand-ins
-''' in a desktop folder of each test's own.
+''' Open and Get for Lunascape, SeaMonkey, Netscape 9/7/4, Hidemaru, IETester and the two "any
+''' program" slots, run on the user32 and browser stand-ins in a desktop folder of each test's
+''' own.
 ''' </summary>
-Public Class BrowserTestsB
+Public Class OtherBrowserOpenGetTests
     Implements IDisposable
 
     Private ReadOnly Desk As String = NewDesktop()
