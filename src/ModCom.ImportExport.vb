@@ -205,7 +205,7 @@ Module ModCom
         Dim i As Long
         Dim BML As New BookmarkList
         Dim tmpStr As String
-        Dim Options As String = 1
+        Dim Options As RegexOptions = RegexOptions.IgnoreCase
         Dim BRStart As String
         Dim BREnd As String
         Dim BRFolder As String
